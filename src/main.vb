@@ -62,7 +62,7 @@ System.IO.Path.Combine(System.Windows.Forms.Application.StartupPath, "D3Pic")
     Public ReWinP As Boolean
 
     <STAThread()> _
-    Sub a(ByVal cmd As String())  '画面起動
+    Sub Main(ByVal cmd As String())  '画面起動
         ' Logging starts off and dbg.txt is removed, so each run begins a fresh log.
         Dbm = False
         If System.IO.File.Exists(DbFile) = True Then
