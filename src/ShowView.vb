@@ -112,6 +112,8 @@ Public Class ShowView
                 ' The second pass covers the whole list, not only the new paths. Rows whose column
                 ' 8 is anything but "NoImage" are already done and are skipped.
                 For i = 0 To ListView1.Items.Count - 1
+                    ' FilterCheck below can remove rows, so the list may end before the loop does.
+                    If i >= ListView1.Items.Count Then Exit For
                     LItem = ListView1.Items(i)
                     If LItem.SubItems(8).Text <> "NoImage" Then
                         Continue For
@@ -172,6 +174,8 @@ Public Class ShowView
                     RdStr(5) = LItem.SubItems(7).Text
                     RdStr(6) = .CrTime
                     FilterCheck()
+                    ' A row the filter removed is not captured, and the next row now stands at i.
+                    If LItem.ListView Is Nothing Then i -= 1 : Continue For
                     '保存先ファイル名の取得(0が型,1-3が写真名）
                     GetSubFileName(NmStr, SaveF, Dlt(0), Dlt(1), Dlt(2))
                     '画像を取得処理を各３枚
@@ -238,7 +242,7 @@ Public Class ShowView
                                 'サブフォルダがなければ作成する
                                 CrDir(Dlt(ImCount2), False)
                                 'データを保存する.
-                                .AxBmp.Save(Dlt(ImCount2), Imaging.ImageFormat.Jpeg)
+                                If Svm = 0 Then .AxBmp.Save(Dlt(ImCount2), Imaging.ImageFormat.Bmp) Else .AxBmp.Save(Dlt(ImCount2), Imaging.ImageFormat.Jpeg)
                                 ' Each image entry is the SyCode of the saved image, then Chr(2),
                                 ' then DltKil as text.
                                 RdStr(7 + ImCount2) = SyCode(Dlt(ImCount2), DltKil)
@@ -1211,6 +1215,8 @@ NextPc:
 
                 For i = 0 To .Items.Count - 1
                     With .Items(i)
+                        ' Rows an import has not reached yet have no info to judge.
+                        If .SubItems(8).Text = "NoImage" AndAlso .SubItems(3).Text = "" Then Continue For
                         '拡張子
                         If Ck1 AndAlso (CExt(Pr1) <> CExt(Path.GetExtension(.SubItems(1).Text))) Then
                             .Text = "Erase"
@@ -1580,7 +1586,7 @@ Pst:        With .Items(i)
         DirN2 = Path.GetDirectoryName(C_Files)
         'テンポラリフォルダで生成されるフォルダをリストから無視する
 
-        DirN = DirN2.Split("\")
+        DirN = DirN2.Split(Path.DirectorySeparatorChar)
         If DirN(DirN.Length - 1) = "D3Pic" Then Return True
         'フォルダの存在するファイルはシステムファイルとして捕捉
         If CheckSys(C_Files) = False Then Return True
@@ -2689,7 +2695,6 @@ Pst:        With .Items(i)
         '速度計測ストップ開始
         Tme.Reset()
         Tme.Start()
-        If File.Exists(Sltg) AndAlso D_Check(Sltg) = False Then ListF.Add(Sltg)
         ' Each chosen file must exist, pass H_Dot, and not be rejected by D_Check.
         For i As Integer = 0 To C_Path.Length - 1
             'ファイルであればファイル登録

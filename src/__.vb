@@ -183,7 +183,7 @@ Public Class 再生
                 fow.SourceHeight, _
                 -4 * fow.SourceWidth, _
                 Imaging.PixelFormat.Format32bppRgb, _
-                New IntPtr(pBuffer.ToInt32() + (pBufferSize - 4 * fow.SourceWidth)))
+                New IntPtr(pBuffer.ToInt64() + (pBufferSize - 4 * fow.SourceWidth)))
             ' bmp still reads from pBuffer, so its pixels must be copied here before FreeHGlobal.
             ' Freeing first would leave bmp pointing at released memory.
             AxBmp(SlBmp) = New Bitmap(bmp, New Size(VdW, VdH))

@@ -156,7 +156,7 @@ Public Class 再生実験
             ' bytes per pixel the stride is -2560 and the last row starts 2560 bytes before the
             ' end of the buffer.
             BmpTmp = New Bitmap(Bv2.SourceWidth, Bv2.SourceHeight, -4 * Bv2.SourceWidth, _
-                                PixelFormat.Format32bppRgb, CType(CInt(Hd) + (BufSize - 4 * Bv2.SourceWidth), IntPtr))
+                                PixelFormat.Format32bppRgb, CType(CLng(Hd) + (BufSize - 4 * Bv2.SourceWidth), IntPtr))
             ' BmpTmp reads the unmanaged buffer directly, so this scaled copy has to be made
             ' before the buffer is freed.
             AxBmp = New Bitmap(BmpTmp, New Size(VdW, VdH))

@@ -503,7 +503,7 @@ loopA:
         ' extension: C:\v\a.mp4 gives C:\v\D3Pic\a.mp4.dat and a.mp4_F.jpg. Slot 0 is always the
         ' .dat, and callers loop over slots 0 to 3.
         Dim Base As String = System.IO.Path.GetDirectoryName(BaseFileName)
-        Base = Base & "\D3Pic"
+        Base = Base & System.IO.Path.DirectorySeparatorChar & "D3Pic"
         Dim Namae As String = System.IO.Path.GetFileName(BaseFileName)
         Base = System.IO.Path.Combine(Base, Namae)
         DatFile = Base & ".dat"

@@ -2,9 +2,7 @@ Public Class StartTests
     Implements IDisposable
 
     Public Sub New()
-        If File.Exists(SetDat) Then File.Delete(SetDat)
-        ' As in a new process, where Main's defaults leave Svm at 0.
-        DfNail.main.Svm = 0
+        Fresh()
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose

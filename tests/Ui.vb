@@ -25,6 +25,77 @@ Module Ui
         T.Start()
     End Sub
 
+    ''' <summary>Answers the message box or dialog the program shows next.</summary>
+    Public Sub Answer(ByVal Result As DialogResult)
+        Later(Sub() Application.OpenForms(Application.OpenForms.Count - 1).DialogResult = Result)
+    End Sub
+
+    ''' <summary>
+    ''' Chooses in the file or folder dialog the program shows next, as a user does: Names is typed
+    ''' into the file name box (quoted names, in the dialog's InitialDirectory); a folder dialog
+    ''' takes the SelectedPath the test set.
+    ''' </summary>
+    Public Sub Choose(ByVal Dlg As CommonDialog, Optional ByVal Names As String = "")
+        Later(Sub()
+                  Dim Kind As Type = If(TypeOf Dlg Is FileDialog, GetType(FileDialog), Dlg.GetType())
+                  Dim Field = Function(N As String) Kind.GetField(N, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Dlg)
+                  If TypeOf Dlg Is FileDialog Then
+                      DirectCast(Field("fileNameComboBox"), ComboBox).Text = Names
+                      DirectCast(Field("openSaveButton"), Button).PerformClick()
+                  Else
+                      DirectCast(Field("okButton"), Button).PerformClick()
+                  End If
+              End Sub)
+    End Sub
+
+    ''' <summary>A new empty folder for one test's files.</summary>
+    Public Function NewDir() As String
+        Dim D As String = Path.Combine(Path.GetTempPath(), "dfnail-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(D)
+        Return D
+    End Function
+
+    ''' <summary>
+    ''' Makes a 3-second 64x48 video that is red for its first second, green for its second and
+    ''' blue for its last, so the first, middle and last images can be told apart.
+    ''' </summary>
+    Public Function Clip(ByVal FileN As String, Optional ByVal Rate As Integer = 25) As String
+        Dim Src As String = ""
+        For Each C As String In {"red", "lime", "blue"}
+            Src &= " -f lavfi -i color=" & C & ":s=64x48:r=" & Rate & ":d=1"
+        Next
+        Dim P As Process = Process.Start(New ProcessStartInfo("ffmpeg", "-v error -y" & Src & _
+            " -filter_complex concat=n=3 -pix_fmt yuv420p """ & FileN & """") With {.UseShellExecute = False})
+        P.WaitForExit()
+        Return FileN
+    End Function
+
+    ''' <summary>The colour at the centre of a saved image.</summary>
+    Public Function Centre(ByVal FileN As String) As Drawing.Color
+        Using B As New Drawing.Bitmap(New MemoryStream(File.ReadAllBytes(FileN)))
+            Return B.GetPixel(B.Width \ 2, B.Height \ 2)
+        End Using
+    End Function
+
+    ''' <summary>Drops files or folders onto the main window, as a drag from the desktop does.</summary>
+    Public Sub Drop(ByVal Fms As Form, ByVal ParamArray Paths() As String)
+        GetType(Control).GetMethod("OnDragDrop", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Fms, _
+            {New DragEventArgs(New DataObject(DataFormats.FileDrop, Paths), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy)})
+    End Sub
+
+    ''' <summary>As in a new process: no Set.dat, BMP, and no filter on.</summary>
+    Public Sub Fresh()
+        If File.Exists(SetDat) Then File.Delete(SetDat)
+        DfNail.main.Svm = 0
+        DfNail.main.Ck1 = False : DfNail.main.Ck2 = False : DfNail.main.Ck3 = False
+        DfNail.main.Ck4 = False : DfNail.main.Ck5 = False
+    End Sub
+
+    ''' <summary>The list's rows as text: each row's columns joined by "|".</summary>
+    Public Function Rows(ByVal Fms As DfNail.ShowView) As String()
+        Return Fms.ListView1.Items.Cast(Of ListViewItem).Select(Function(R) String.Join("|", R.SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(C) C.Text))).ToArray()
+    End Function
+
     ''' <summary>The open form of this type, as the program showed it.</summary>
     Public Function Open(Of F As Form)() As F
         For Each Fo As Form In Application.OpenForms
