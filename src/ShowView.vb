@@ -1485,7 +1485,7 @@ Pst:        With .Items(i)
 
                 '取得ファイル数分データにファイル名を追加＆重複のチェック
                 For Jkm As Integer = 0 To .SelectedItems.Count - 1
-                    DstD(Jkm) = Path.Combine(DirName, Path.GetFileName(.Items(Jkm).SubItems(2).Text))
+                    DstD(Jkm) = Path.Combine(DirName, Path.GetFileName(.SelectedItems(Jkm).SubItems(2).Text))
                     If File.Exists(DstD(Jkm)) And Not RnFg Then
                         If MsgBox("名前が重複するファイルがあります。" & vbLf & _
                                   "自動リネームを使うとファイルの順番が崩れる恐れがあります。" & vbLf & _
@@ -2046,7 +2046,7 @@ Pst:        With .Items(i)
 
         With ListView1
             For ForCount As Integer = 0 To .SelectedItems.Count - 1
-                FileS = .SelectedItems(ForCount).SubItems(1).Text
+                FileS = .SelectedItems(ForCount).SubItems(2).Text
                 If File.Exists(FileS) = False Then
                     If KillFile(FileS) = False Then
                         .SelectedItems(ForCount).SubItems(8).Text = "削除できないイメージがありました。"

@@ -264,8 +264,8 @@ loopA:
             Dim i As Integer
             With Fms.ListView1
                 For i = 0 To .SelectedItems.Count - 1
-                    ' Column 1 of the list holds the full path.
-                    If AcsessCheck(.SelectedItems(i).SubItems(1).Text) = False Then
+                    ' Column 2 of the list holds the full path.
+                    If AcsessCheck(.SelectedItems(i).SubItems(2).Text) = False Then
                         AcOkay = False
                         Exit Function
                     End If
@@ -522,10 +522,11 @@ loopA:
     End Sub
 
     Public Sub CrDir(ByVal DirNme As String, ByVal PlusFg As Boolean)
-        ' Only the directory part of DirNme is used, so pass a file path.
+        ' Only the directory part of DirNme is used, so pass a file path. With PlusFg, DirNme is
+        ' the folder itself and its D3Pic folder is made.
         Dim Fma As String = System.IO.Path.GetDirectoryName(DirNme)
         If PlusFg = True Then
-            Fma = Fma + D_Fol
+            Fma = System.IO.Path.Combine(DirNme, D_Fol)
         End If
         If System.IO.Directory.Exists(Fma) = False Then
             System.IO.Directory.CreateDirectory(Fma)

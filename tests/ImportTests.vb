@@ -13,10 +13,6 @@ Public Class ImportTests
         Fresh()
     End Sub
 
-    Private Function Pic(ByVal Video As String, ByVal Part As String) As String
-        Return Path.Combine(Path.GetDirectoryName(Video), "D3Pic", Path.GetFileName(Video) & Part)
-    End Function
-
     ''' <summary>The three images show the first (red), middle (green) and last (blue) seconds.</summary>
     Private Sub AssertCaptured(ByVal Video As String, ByVal Ext As String, ByVal Magic As Byte)
         Dim Want() As Color = {Color.Red, Color.Lime, Color.Blue}
@@ -42,7 +38,7 @@ Public Class ImportTests
         Start(Sub(Fms)
                   DfNail.main.Sz = 32
                   Fms.OpenFileDialog1.InitialDirectory = Dir
-                  Choose(Fms.OpenFileDialog1, """c2.mp4"" ""notes.txt"" ""c1.mp4""")
+                  Steps(Choose(Fms.OpenFileDialog1, """c2.mp4"" ""notes.txt"" ""c1.mp4"""))
                   Fms.ファイルよりToolStripMenuItem.PerformClick()
                   Dim R() As String = Rows(Fms)
                   Assert.Equal(3, R.Length)
@@ -54,7 +50,7 @@ Public Class ImportTests
                   AssertCaptured(C2, ".bmp", AscW("B"c))
 
                   Fms.全てToolStripMenuItem.PerformClick()
-                  Choose(Fms.OpenFileDialog1, """c1.mp4""")
+                  Steps(Choose(Fms.OpenFileDialog1, """c1.mp4"""))
                   Fms.ファイルよりToolStripMenuItem.PerformClick()
                   Assert.Equal("1|c1.mp4|" & C1 & "|3.0|25.0|64|48|" & (New FileInfo(C1).Length / 1000) & "|既存のファイルを使用します。", Rows(Fms).Single())
                   Assert.Equal(Color.Blue, Fms.ListView1.Items(0).ForeColor)
@@ -69,14 +65,14 @@ Public Class ImportTests
                   DfNail.main.Sz = 32
                   DfNail.main.Svm = 1
                   Fms.FolderBrowserDialog1.SelectedPath = Dir
-                  Choose(Fms.FolderBrowserDialog1)
+                  Steps(Choose(Fms.FolderBrowserDialog1))
                   Fms.フォルダよりToolStripMenuItem.PerformClick()
                   Assert.Equal({"c1.mp4", "c2.mp4"}, Fms.ListView1.Items.Cast(Of ListViewItem).Select(Function(R) R.SubItems(1).Text))
                   AssertCaptured(C1, ".jpg", &HFF)
                   AssertCaptured(C2, ".jpg", &HFF)
 
                   Fms.全てToolStripMenuItem.PerformClick()
-                  Choose(Fms.FolderBrowserDialog1)
+                  Steps(Choose(Fms.FolderBrowserDialog1))
                   Fms.フォルダよりToolStripMenuItem.PerformClick()
                   Assert.Equal({"既存のファイルを使用します。", "既存のファイルを使用します。"}, Fms.ListView1.Items.Cast(Of ListViewItem).Select(Function(R) R.SubItems(8).Text))
               End Sub)
@@ -147,10 +143,10 @@ Public Class ImportTests
                             Dim Plg As DfNail.再生 = Open(Of DfNail.再生)()
                             For Each At As Integer In {0, 50, 90}
                                 Plg.TrackBar1.Value = At
-                                If At = 90 Then Answer(DialogResult.No)
+                                If At = 90 Then Steps(Answer(DialogResult.No))
                                 Plg.Button6.PerformClick()
                             Next
-                            Answer(DialogResult.OK)
+                            Steps(Answer(DialogResult.OK))
                             Plg.Button1.PerformClick()
                             Plg.Close()
                         End Sub)

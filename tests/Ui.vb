@@ -25,28 +25,59 @@ Module Ui
         T.Start()
     End Sub
 
-    ''' <summary>Answers the message box or dialog the program shows next.</summary>
-    Public Sub Answer(ByVal Result As DialogResult)
-        Later(Sub() Application.OpenForms(Application.OpenForms.Count - 1).DialogResult = Result)
+    ''' <summary>The titles of the message boxes Answer answered, in order.</summary>
+    Public ReadOnly Answered As New List(Of String)
+
+    ''' <summary>Runs each step in the window the program shows at that point, one after another.</summary>
+    Public Sub Steps(ByVal ParamArray Acts() As Action)
+        Later(Sub()
+                  Acts(0)()
+                  If Acts.Length > 1 Then Steps(Acts.Skip(1).ToArray())
+              End Sub)
     End Sub
 
+    Private Function Top() As Form
+        Return Application.OpenForms(Application.OpenForms.Count - 1)
+    End Function
+
+    ''' <summary>Answers the message box the program shows.</summary>
+    Public Function Answer(ByVal Result As DialogResult) As Action
+        Return Sub()
+                   Answered.Add(Top().Text)
+                   Top().DialogResult = Result
+               End Sub
+    End Function
+
+    ''' <summary>Types Text into the input box the program shows and presses OK.</summary>
+    Public Function Typed(ByVal Text As String) As Action
+        Return Sub()
+                   Dim F As Form = Top()
+                   Dim Box As Control = F
+                   While Not TypeOf Box Is TextBox
+                       Box = F.GetNextControl(Box, True)
+                   End While
+                   Box.Text = Text
+                   F.DialogResult = DialogResult.OK
+               End Sub
+    End Function
+
     ''' <summary>
-    ''' Chooses in the file or folder dialog the program shows next, as a user does: Names is typed
+    ''' Chooses in the file or folder dialog the program shows, as a user does: Names is typed
     ''' into the file name box (quoted names, in the dialog's InitialDirectory); a folder dialog
     ''' takes the SelectedPath the test set.
     ''' </summary>
-    Public Sub Choose(ByVal Dlg As CommonDialog, Optional ByVal Names As String = "")
-        Later(Sub()
-                  Dim Kind As Type = If(TypeOf Dlg Is FileDialog, GetType(FileDialog), Dlg.GetType())
-                  Dim Field = Function(N As String) Kind.GetField(N, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Dlg)
-                  If TypeOf Dlg Is FileDialog Then
-                      DirectCast(Field("fileNameComboBox"), ComboBox).Text = Names
-                      DirectCast(Field("openSaveButton"), Button).PerformClick()
-                  Else
-                      DirectCast(Field("okButton"), Button).PerformClick()
-                  End If
-              End Sub)
-    End Sub
+    Public Function Choose(ByVal Dlg As CommonDialog, Optional ByVal Names As String = "") As Action
+        Return Sub()
+                   Dim Kind As Type = If(TypeOf Dlg Is FileDialog, GetType(FileDialog), Dlg.GetType())
+                   Dim Field = Function(N As String) Kind.GetField(N, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Dlg)
+                   If TypeOf Dlg Is FileDialog Then
+                       DirectCast(Field("fileNameComboBox"), ComboBox).Text = Names
+                       DirectCast(Field("openSaveButton"), Button).PerformClick()
+                   Else
+                       DirectCast(Field("okButton"), Button).PerformClick()
+                   End If
+               End Sub
+    End Function
 
     ''' <summary>A new empty folder for one test's files.</summary>
     Public Function NewDir() As String
@@ -68,6 +99,11 @@ Module Ui
             " -filter_complex concat=n=3 -pix_fmt yuv420p """ & FileN & """") With {.UseShellExecute = False})
         P.WaitForExit()
         Return FileN
+    End Function
+
+    ''' <summary>A file the program keeps for a video in the D3Pic folder beside it.</summary>
+    Public Function Pic(ByVal Video As String, ByVal Part As String) As String
+        Return Path.Combine(Path.GetDirectoryName(Video), "D3Pic", Path.GetFileName(Video) & Part)
     End Function
 
     ''' <summary>The colour at the centre of a saved image.</summary>
@@ -107,6 +143,7 @@ Module Ui
     ''' <summary>Starts the program as a user does and runs Act in its main window, which then closes.</summary>
     Public Sub Start(ByVal Act As Action(Of DfNail.ShowView))
         Failure = Nothing
+        Answered.Clear()
         Later(Sub()
                   Try
                       Act(DfNail.main.Fms)
