@@ -34,6 +34,6 @@ Public Class J_Filter
         main.Pr5a = CSng(Val(T5a.Text))
         main.Pr5b = CSng(Val(T5b.Text))
         ' This closes the form, so all values must be stored before it.
-        Me.Dispose()
+        Me.Close()
     End Sub
 End Class

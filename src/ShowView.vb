@@ -2373,8 +2373,7 @@ Pst:        With .Items(i)
                 ToolStripProgressBar1.Maximum = T * T
                 ReDim Ps(T, T)
 
-                ' Only the upper triangle is computed and then mirrored, so Ps is symmetric. The
-                ' diagonal stays 0.
+                ' Each pair is compared both ways, once for each order. The diagonal stays 0.
                 For CounI = 0 To T
                     For CounJ = CounI + 1 To T
                         '画像照合
@@ -2385,10 +2384,9 @@ Pst:        With .Items(i)
 
                         If File.Exists(St1(CounJ)) AndAlso File.Exists(St2(CounI)) Then
                             ' Ps(I, J) compares the first image of J with the last image of I,
-                            ' that is how well J follows I. The mirrored entry gets the same
-                            ' value.
+                            ' that is how well J follows I, and Ps(J, I) how well I follows J.
                             Ps(CounI, CounJ) = Lps(St1(CounJ), St2(CounI))
-                            Ps(CounJ, CounI) = Ps(CounI, CounJ)
+                            Ps(CounJ, CounI) = Lps(St1(CounI), St2(CounJ))
                         Else
                             ' -2 marks a pair with a missing image. The sorts only take scores
                             ' above 0, so such pairs never link.

@@ -1,18 +1,12 @@
 Public Class FileTests
-    Implements IDisposable
-    Private ReadOnly Dir As String = NewDir()
+    Inherits Fixture
     Private ReadOnly C1 As String = Clip(Path.Combine(Dir, "c1.mp4"))
     Private ReadOnly C2 As String = Clip(Path.Combine(Dir, "c2.mp4"))
     Private ReadOnly Parts() As String = {".dat", "_F.bmp", "_C.bmp", "_E.bmp"}
 
-    Public Sub New()
-        Fresh()
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        Directory.Delete(Dir, True)
+    Public Overrides Sub Dispose()
+        MyBase.Dispose()
         If Directory.Exists(DfNail.main.DmFol) Then Directory.Delete(DfNail.main.DmFol, True)
-        Fresh()
     End Sub
 
     Private Sub AssertWithPics(ByVal Video As String, ByVal Present As Boolean)

@@ -1,17 +1,5 @@
-Imports System.Drawing
-
 Public Class ImportTests
-    Implements IDisposable
-    Private ReadOnly Dir As String = NewDir()
-
-    Public Sub New()
-        Fresh()
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        Directory.Delete(Dir, True)
-        Fresh()
-    End Sub
+    Inherits Fixture
 
     ''' <summary>The three images show the first (red), middle (green) and last (blue) seconds.</summary>
     Private Sub AssertCaptured(ByVal Video As String, ByVal Ext As String, ByVal Magic As Byte)

@@ -1,13 +1,5 @@
 Public Class StartTests
-    Implements IDisposable
-
-    Public Sub New()
-        Fresh()
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        If File.Exists(SetDat) Then File.Delete(SetDat)
-    End Sub
+    Inherits Fixture
 
     <Fact>
     Public Sub StartShowsTitleAndDefaultsWithoutSetDat()

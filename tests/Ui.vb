@@ -16,13 +16,18 @@ Module Ui
                                Try
                                    Act()
                                Catch ex As Exception
-                                   If Failure Is Nothing Then Failure = ex
-                                   For i As Integer = Application.OpenForms.Count - 1 To 0 Step -1
-                                       Application.OpenForms(i).Close()
-                                   Next
+                                   Abort(ex)
                                End Try
                            End Sub
         T.Start()
+    End Sub
+
+    ''' <summary>Keeps the first failure and ends every window; a modal one ends on its DialogResult even where Close is ignored.</summary>
+    Private Sub Abort(ByVal ex As Exception)
+        If Failure Is Nothing Then Failure = ex
+        For i As Integer = Application.OpenForms.Count - 1 To 0 Step -1
+            Application.OpenForms(i).DialogResult = DialogResult.Abort
+        Next
     End Sub
 
     ''' <summary>The titles of the message boxes Answer answered, in order.</summary>
@@ -31,8 +36,13 @@ Module Ui
     ''' <summary>Runs each step in the window the program shows at that point, one after another.</summary>
     Public Sub Steps(ByVal ParamArray Acts() As Action)
         Later(Sub()
-                  Acts(0)()
-                  If Acts.Length > 1 Then Steps(Acts.Skip(1).ToArray())
+                  ' Until the program's next dialog is up, the step waits.
+                  If Not Top().Modal OrElse Top() Is DfNail.main.Fms Then
+                      Steps(Acts)
+                  Else
+                      Acts(0)()
+                      If Acts.Length > 1 Then Steps(Acts.Skip(1).ToArray())
+                  End If
               End Sub)
     End Sub
 
@@ -107,16 +117,20 @@ Module Ui
     End Function
 
     ''' <summary>The colour at the centre of a saved image.</summary>
-    Public Function Centre(ByVal FileN As String) As Drawing.Color
-        Using B As New Drawing.Bitmap(New MemoryStream(File.ReadAllBytes(FileN)))
+    Public Function Centre(ByVal FileN As String) As Color
+        Using B As New Bitmap(New MemoryStream(File.ReadAllBytes(FileN)))
             Return B.GetPixel(B.Width \ 2, B.Height \ 2)
         End Using
     End Function
 
     ''' <summary>Drops files or folders onto the main window, as a drag from the desktop does.</summary>
     Public Sub Drop(ByVal Fms As Form, ByVal ParamArray Paths() As String)
-        GetType(Control).GetMethod("OnDragDrop", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Fms, _
-            {New DragEventArgs(New DataObject(DataFormats.FileDrop, Paths), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy)})
+        Raise(Fms, "OnDragDrop", New DragEventArgs(New DataObject(DataFormats.FileDrop, Paths), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy))
+    End Sub
+
+    ''' <summary>Raises a control's event as the user's mouse would, through its On... method.</summary>
+    Public Sub Raise(ByVal Target As Control, ByVal OnEvent As String, ByVal Args As EventArgs)
+        GetType(Control).GetMethod(OnEvent, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Target, {Args})
     End Sub
 
     ''' <summary>As in a new process: no Set.dat, BMP, and no filter on.</summary>
@@ -151,7 +165,27 @@ Module Ui
                       DfNail.main.Fms.Close()
                   End Try
               End Sub)
+        ' A window nobody answers fails the test instead of holding the run.
+        Dim Dog As New Timer With {.Interval = 120000}
+        AddHandler Dog.Tick, Sub() Abort(New TimeoutException("The program's windows were still open"))
+        Dog.Start()
         DfNail.main.Main(New String() {})
+        Dog.Dispose()
         If Failure IsNot Nothing Then Throw New Exception("In the program's windows", Failure)
     End Sub
 End Module
+
+''' <summary>A test's own folder, and the program's state as in a new process before and after.</summary>
+Public MustInherit Class Fixture
+    Implements IDisposable
+    Protected ReadOnly Dir As String = NewDir()
+
+    Public Sub New()
+        Fresh()
+    End Sub
+
+    Public Overridable Sub Dispose() Implements IDisposable.Dispose
+        Directory.Delete(Dir, True)
+        Fresh()
+    End Sub
+End Class

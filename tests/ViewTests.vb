@@ -1,0 +1,104 @@
+Public Class ViewTests
+    Inherits Fixture
+    Private ReadOnly Clips() As String = Enumerable.Range(1, 5).Select(Function(N) Clip(Path.Combine(Dir, "c" & N & ".mp4"))).ToArray()
+
+
+    Private Shared Function Selected(ByVal Fms As DfNail.ShowView) As Integer()
+        Return Fms.ListView1.SelectedItems.Cast(Of ListViewItem).Select(Function(R) R.Index).ToArray()
+    End Function
+
+    <Fact>
+    Public Sub ThumbnailViewShowsOneImagePerRowActsOnTheListAndGivesTheSelectionBack()
+        Start(Sub(Fms)
+                  DfNail.main.Sz = 32
+                  Drop(Fms, Clips)
+                  Fms.ListView1.Items(0).Selected = True
+                  Steps(Sub()
+                            Dim Sfm As DfNail.Samnail = Open(Of DfNail.Samnail)()
+                            Assert.False(Fms.Visible)
+                            Assert.Equal(5, Sfm.ListView1.Items.Count)
+                            Assert.Equal(5, Sfm.ImageList1.Images.Count)
+                            Assert.Equal(Color.Red.R, CType(Sfm.ImageList1.Images(0), Bitmap).GetPixel(16, 16).R)
+                            Sfm.小さくするToolStripMenuItem.PerformClick()
+                            Assert.Equal(226, Sfm.H_Size)
+                            Assert.Equal(New Size(226, 226), Sfm.ImageList1.ImageSize)
+                            Sfm.中間のイメージToolStripMenuItem.PerformClick()
+                            Assert.Equal("中間のイメージ", Sfm.Text)
+                            Assert.Equal(Color.Lime.G, CType(Sfm.ImageList1.Images(0), Bitmap).GetPixel(16, 16).G)
+                            Sfm.ListView1.SelectedItems.Clear()
+                            Sfm.ListView1.Items(4).Selected = True
+                            Sfm.選択アイテムToolStripMenuItem.PerformClick()
+                            Assert.Equal(4, Fms.ListView1.Items.Count)
+                            Assert.Equal(4, Sfm.ListView1.Items.Count)
+                            Sfm.ListView1.Items(2).Selected = True
+                            Sfm.Close()
+                        End Sub)
+                  Fms.Snw.PerformClick()
+                  Assert.True(Fms.Visible)
+                  Assert.False(Fms.Snw.Checked)
+                  Assert.Equal({2}, Selected(Fms))
+              End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ImagePreviewShowsTheRowsAroundTheSelectionAndOpensTheSnapshot()
+        Start(Sub(Fms)
+                  DfNail.main.Sz = 32
+                  Drop(Fms, Clips)
+                  Fms.ListView1.Items(1).Selected = True
+                  Fms.TstToolStripMenuItem.PerformClick()
+                  Dim Frm As DfNail.MainFrm = Open(Of DfNail.MainFrm)()
+                  Assert.Equal({-1, 0, 1, 2, 3}, Frm.Ix)
+                  Assert.Equal("c2.mp4", Frm.Lb(2).Text)
+                  Assert.NotNull(Frm.Pb(8).Image)
+
+                  Raise(Frm, "OnMouseWheel", New MouseEventArgs(MouseButtons.None, 0, 10, 10, -120))
+                  Assert.Equal({2}, Selected(Fms))
+                  Assert.Equal("c3.mp4", Frm.Lb(2).Text)
+                  Raise(Frm.PictureBox13, "OnClick", EventArgs.Empty)
+                  Assert.Equal({4}, Selected(Fms))
+                  Assert.Equal({2, 3, 4, -1, -1}, Frm.Ix)
+                  Dim Before As Integer = Frm.PictureBox1.Width
+                  Frm.拡大ToolStripMenuItem.PerformClick()
+                  Assert.Equal(Before + 30, Frm.PictureBox1.Width)
+
+                  Frm.スナップショットToolStripMenuItem.PerformClick()
+                  Dim Sf As DfNail.Snap = Open(Of DfNail.Snap)()
+                  Assert.Equal("5 - c5.mp4", Sf.Text)
+                  Assert.Same(Frm.PictureBox9.Image, Sf.PictureBox3.Image)
+                  Frm.Close()
+                  Assert.False(Fms.TstToolStripMenuItem.Checked)
+              End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub PlaybackPlaysFromTheSelectedRowSeeksAndFollowsTheList()
+        Start(Sub(Fms)
+                  Drop(Fms, Clips)
+                  Fms.ListView1.Items(3).Selected = True
+                  Fms.RunW.PerformClick()
+                  Dim Fmd As DfNail.RunMov = Open(Of DfNail.RunMov)()
+                  Assert.Equal("File - 4 : c4.mp4", Fmd.Text)
+                  Assert.Null(Fms.ListView1.ContextMenuStrip)
+                  Fmd.Button4.PerformClick()
+                  Fmd.TrackBar1.Value = 50
+                  Dim Wait As Stopwatch = Stopwatch.StartNew()
+                  While Wait.ElapsedMilliseconds < 600
+                      Application.DoEvents()
+                  End While
+                  Assert.Equal("1.5 / 3.0 Sec", Fmd.Label1.Text)
+
+                  Fms.ListView1.Items(0).Selected = True
+                  Assert.Equal("File - 1 : c1.mp4", Fmd.Text)
+                  Fmd.TrackBar1.Value = 99
+                  Wait.Restart()
+                  While Fmd.Text = "File - 1 : c1.mp4" AndAlso Wait.ElapsedMilliseconds < 3000
+                      Application.DoEvents()
+                  End While
+                  Assert.Equal("File - 2 : c2.mp4", Fmd.Text)
+                  Assert.Equal({1}, Selected(Fms))
+                  Fmd.Close()
+                  Assert.Same(Fms.ContextMenuStrip1, Fms.ListView1.ContextMenuStrip)
+              End Sub)
+    End Sub
+End Class
