@@ -147,7 +147,7 @@ Partial Class Setting
         'RadioButton2
         '
         Me.RadioButton2.AutoSize = True
-        Me.RadioButton2.Location = New System.Drawing.Point(100, 20)
+        Me.RadioButton2.Location = New System.Drawing.Point(140, 20)
         Me.RadioButton2.Name = "RadioButton2"
         Me.RadioButton2.TabIndex = 1
         Me.RadioButton2.Text = "JPG"
