@@ -16,10 +16,6 @@ Public Class FileTests
         Next
     End Sub
 
-    Private Function Paths(ByVal Fms As DfNail.ShowView) As String()
-        Return Fms.ListView1.Items.Cast(Of ListViewItem).Select(Function(R) R.SubItems(2).Text).ToArray()
-    End Function
-
     <Fact>
     Public Sub RenameOneTakesTheTypedNameAndRefusesAnExistingOne()
         Start(Sub(Fms)
@@ -37,7 +33,7 @@ Public Class FileTests
                   Dim Renamed As String = Path.Combine(Dir, "renamed.mp4")
                   AssertWithPics(C1, False)
                   AssertWithPics(Renamed, True)
-                  Assert.Equal({Renamed, C2}, Paths(Fms))
+                  Assert.Equal({Renamed, C2}, Column(Fms, 2))
                   Assert.Equal("renamed.mp4", Fms.ListView1.Items(0).SubItems(1).Text)
               End Sub)
     End Sub
@@ -59,7 +55,7 @@ Public Class FileTests
                   Steps(Typed("clip/5"), Answer(DialogResult.OK))
                   Fms.全てのファイルをToolStripMenuItem.PerformClick()
                   Dim Want() As String = {Path.Combine(Dir, "clip005.mp4"), Path.Combine(Dir, "clip006.mp4")}
-                  Assert.Equal(Want, Paths(Fms))
+                  Assert.Equal(Want, Column(Fms, 2))
                   AssertWithPics(Want(0), True)
                   AssertWithPics(Want(1), True)
                   AssertWithPics(C1, False)
@@ -79,7 +75,7 @@ Public Class FileTests
                   Fms.ToolStripMenuItem5.PerformClick()
                   Assert.Equal({"リネームの確認", "情報"}, Answered)
                   Dim Moved As String = Path.Combine(Dest, "c2(1).mp4")
-                  Assert.Equal({C1, Moved}, Paths(Fms))
+                  Assert.Equal({C1, Moved}, Column(Fms, 2))
                   AssertWithPics(Moved, True)
                   AssertWithPics(C2, False)
                   AssertWithPics(C1, True)
@@ -122,7 +118,7 @@ Public Class FileTests
                   Assert.Equal({"エラー", "削除", "情報"}, Answered)
                   AssertWithPics(C1, False)
                   AssertWithPics(C2, True)
-                  Assert.Equal({C2}, Paths(Fms))
+                  Assert.Equal({C2}, Column(Fms, 2))
               End Sub)
     End Sub
 
@@ -142,7 +138,7 @@ Public Class FileTests
                   ' The drop target moved c1 and copied c2.
                   File.Move(C1, Path.Combine(Dir, "elsewhere.mp4"))
                   GetType(DfNail.ShowView).GetMethod("FileNoneCheck", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Fms, Nothing)
-                  Assert.Equal({C2}, Paths(Fms))
+                  Assert.Equal({C2}, Column(Fms, 2))
                   AssertWithPics(C1, False)
                   AssertWithPics(C2, True)
               End Sub)

@@ -55,14 +55,14 @@ Public Class ImportTests
                   Fms.FolderBrowserDialog1.SelectedPath = Dir
                   Steps(Choose(Fms.FolderBrowserDialog1))
                   Fms.フォルダよりToolStripMenuItem.PerformClick()
-                  Assert.Equal({"c1.mp4", "c2.mp4"}, Fms.ListView1.Items.Cast(Of ListViewItem).Select(Function(R) R.SubItems(1).Text))
+                  Assert.Equal({"c1.mp4", "c2.mp4"}, Column(Fms, 1))
                   AssertCaptured(C1, ".jpg", &HFF)
                   AssertCaptured(C2, ".jpg", &HFF)
 
                   Fms.全てToolStripMenuItem.PerformClick()
                   Steps(Choose(Fms.FolderBrowserDialog1))
                   Fms.フォルダよりToolStripMenuItem.PerformClick()
-                  Assert.Equal({"既存のファイルを使用します。", "既存のファイルを使用します。"}, Fms.ListView1.Items.Cast(Of ListViewItem).Select(Function(R) R.SubItems(8).Text))
+                  Assert.Equal({"既存のファイルを使用します。", "既存のファイルを使用します。"}, Column(Fms, 8))
               End Sub)
     End Sub
 
@@ -73,7 +73,7 @@ Public Class ImportTests
         Start(Sub(Fms)
                   DfNail.main.Sz = 32
                   Drop(Fms, Path.Combine(Dir, "sub"), C1)
-                  Assert.Equal({C1, C2}, Fms.ListView1.Items.Cast(Of ListViewItem).Select(Function(R) R.SubItems(2).Text))
+                  Assert.Equal({C1, C2}, Column(Fms, 2))
                   AssertCaptured(C1, ".bmp", AscW("B"c))
                   AssertCaptured(C2, ".bmp", AscW("B"c))
               End Sub)
@@ -85,14 +85,14 @@ Public Class ImportTests
         Start(Sub(Fms)
                   Later(Sub() Fms.Button3.PerformClick(), 1)
                   Drop(Fms, C1, C2)
-                  Assert.Equal({"処理がスキップされました", "取り込み完了"}, Fms.ListView1.Items.Cast(Of ListViewItem).Select(Function(R) R.SubItems(8).Text))
+                  Assert.Equal({"処理がスキップされました", "取り込み完了"}, Column(Fms, 8))
                   Assert.False(File.Exists(Pic(C1, ".dat")))
 
                   Fms.全てToolStripMenuItem.PerformClick()
                   File.Delete(Pic(C2, ".dat"))
                   Later(Sub() Fms.Button4.PerformClick(), 1)
                   Drop(Fms, C1, C2)
-                  Assert.Equal({"処理がスキップされました", "NoImage"}, Fms.ListView1.Items.Cast(Of ListViewItem).Select(Function(R) R.SubItems(8).Text))
+                  Assert.Equal({"処理がスキップされました", "NoImage"}, Column(Fms, 8))
                   Assert.False(File.Exists(Pic(C2, ".dat")))
                   Assert.True(Fms.ListView1.Enabled)
               End Sub)

@@ -5,10 +5,6 @@ Public Class ListTests
         Return Enumerable.Range(1, Count).Select(Function(N) Clip(Path.Combine(Dir, "c" & N & ".mp4"))).ToArray()
     End Function
 
-    Private Shared Function Names(ByVal Fms As DfNail.ShowView) As String()
-        Return Fms.ListView1.Items.Cast(Of ListViewItem).Select(Function(R) R.SubItems(1).Text).ToArray()
-    End Function
-
     Private Shared Sub SelectRows(ByVal Fms As DfNail.ShowView, ByVal ParamArray Rows() As Integer)
         Fms.ListView1.SelectedItems.Clear()
         For Each R As Integer In Rows
@@ -23,18 +19,18 @@ Public Class ListTests
                   Drop(Fms, C)
                   SelectRows(Fms, 2)
                   Fms.上絵ToolStripMenuItem.PerformClick()
-                  Assert.Equal({"c3.mp4", "c1.mp4", "c2.mp4", "c4.mp4"}, Names(Fms))
+                  Assert.Equal({"c3.mp4", "c1.mp4", "c2.mp4", "c4.mp4"}, Column(Fms, 1))
                   Assert.Equal("1", Fms.ListView1.Items(0).Text)
                   SelectRows(Fms, 1, 2)
                   Fms.下へToolStripMenuItem1.PerformClick()
-                  Assert.Equal({"c3.mp4", "c4.mp4", "c1.mp4", "c2.mp4"}, Names(Fms))
+                  Assert.Equal({"c3.mp4", "c4.mp4", "c1.mp4", "c2.mp4"}, Column(Fms, 1))
                   Fms.上へToolStripMenuItem1.PerformClick()
-                  Assert.Equal({"c3.mp4", "c1.mp4", "c2.mp4", "c4.mp4"}, Names(Fms))
+                  Assert.Equal({"c3.mp4", "c1.mp4", "c2.mp4", "c4.mp4"}, Column(Fms, 1))
                   SelectRows(Fms, 0)
                   Fms.一番下へToolStripMenuItem.PerformClick()
-                  Assert.Equal({"c1.mp4", "c2.mp4", "c4.mp4", "c3.mp4"}, Names(Fms))
+                  Assert.Equal({"c1.mp4", "c2.mp4", "c4.mp4", "c3.mp4"}, Column(Fms, 1))
                   Fms.上へToolStripMenuItem1.PerformClick()
-                  Assert.Equal({"c1.mp4", "c2.mp4", "c3.mp4", "c4.mp4"}, Names(Fms))
+                  Assert.Equal({"c1.mp4", "c2.mp4", "c3.mp4", "c4.mp4"}, Column(Fms, 1))
               End Sub)
     End Sub
 
@@ -70,7 +66,7 @@ Public Class ListTests
                   SelectRows(Fms, 2)
                   Later(Sub() Fms.Button4.PerformClick(), 1)
                   Fms.全てのアイテムを並べ替えるToolStripMenuItem.PerformClick()
-                  Assert.Equal({"a.mp4", "b.mp4", "c.mp4", "d.mp4", "e.mp4"}, Names(Fms))
+                  Assert.Equal({"a.mp4", "b.mp4", "c.mp4", "d.mp4", "e.mp4"}, Column(Fms, 1))
                   Assert.True(Fms.ListView1.Enabled)
 
                   SelectRows(Fms, 1)
@@ -100,18 +96,18 @@ Public Class ListTests
         File.WriteAllText(Path.Combine(Dir, "notes.txt"), "not a video")
         Start(Sub(Fms)
                   Drop(Fms, Dir)
-                  Assert.Equal({"c1.mp4", "c2.mp4", "c3.mp4", "notes.txt"}, Names(Fms))
+                  Assert.Equal({"c1.mp4", "c2.mp4", "c3.mp4", "notes.txt"}, Column(Fms, 1))
                   Fms.未対応アイテムを削除ToolStripMenuItem.PerformClick()
-                  Assert.Equal({"c1.mp4", "c2.mp4", "c3.mp4"}, Names(Fms))
+                  Assert.Equal({"c1.mp4", "c2.mp4", "c3.mp4"}, Column(Fms, 1))
                   SelectRows(Fms, 0)
                   Fms.選択アイテムをクリアToolStripMenuItem.PerformClick()
-                  Assert.Equal({"c2.mp4", "c3.mp4"}, Names(Fms))
+                  Assert.Equal({"c2.mp4", "c3.mp4"}, Column(Fms, 1))
                   Assert.Equal("1", Fms.ListView1.Items(0).Text)
                   SelectRows(Fms, 1)
                   Fms.選択アイテム以外をクリアToolStripMenuItem.PerformClick()
-                  Assert.Equal({"c3.mp4"}, Names(Fms))
+                  Assert.Equal({"c3.mp4"}, Column(Fms, 1))
                   Fms.全てToolStripMenuItem.PerformClick()
-                  Assert.Empty(Names(Fms))
+                  Assert.Empty(Column(Fms, 1))
                   Assert.Equal(9, Fms.ListView1.Columns.Count)
                   Assert.True(File.Exists(C(2)))
               End Sub)
@@ -130,7 +126,7 @@ Public Class ListTests
                             Fl.Button1.PerformClick()
                         End Sub)
                   Fms.選択したファイルを基準にフィルタするToolStripMenuItem.PerformClick()
-                  Assert.Equal({"b.avi"}, Names(Fms))
+                  Assert.Equal({"b.avi"}, Column(Fms, 1))
                   Assert.True(Fms.Enabled)
 
                   Steps(Sub()
@@ -143,11 +139,11 @@ Public Class ListTests
                   Fms.フィルタ設定ToolStripMenuItem1.PerformClick()
                   Assert.True(Fms.Enabled)
                   Drop(Fms, C(1))
-                  Assert.Equal({"b.avi"}, Names(Fms))
+                  Assert.Equal({"b.avi"}, Column(Fms, 1))
 
                   Fms.フィルタを初期値に戻すToolStripMenuItem.PerformClick()
                   Drop(Fms, C(1))
-                  Assert.Equal({"b.avi", "c2.mp4"}, Names(Fms))
+                  Assert.Equal({"b.avi", "c2.mp4"}, Column(Fms, 1))
               End Sub)
     End Sub
 

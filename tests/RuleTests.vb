@@ -89,22 +89,21 @@ Public Class RuleTests
                       Dim V() As String = Row.Split("|"c)
                       Fms.ListView1.Items.Add(New ListViewItem({"", V(0), V(0), V(1), V(2), V(3), V(4), V(5), If(V.Length > 6, V(6), "done")}))
                   Next
-                  Dim Keep = Function() Fms.ListView1.Items.Cast(Of ListViewItem).Select(Function(R) R.SubItems(1).Text).ToArray()
                   DfNail.main.Ck3 = True : DfNail.main.Pr3a = 50 : DfNail.main.Pr3b = 100
                   Fms.FilterCheck()
-                  Assert.Equal({"a.mp4", "b.avi", "c.mp4", "d.mp4", "f.mp4"}, Keep())
+                  Assert.Equal({"a.mp4", "b.avi", "c.mp4", "d.mp4", "f.mp4"}, Column(Fms, 1))
                   DfNail.main.Ck4 = True : DfNail.main.Pr4a = 1 : DfNail.main.Pr4b = 5
                   Fms.FilterCheck()
-                  Assert.Equal({"a.mp4", "b.avi", "d.mp4", "f.mp4"}, Keep())
+                  Assert.Equal({"a.mp4", "b.avi", "d.mp4", "f.mp4"}, Column(Fms, 1))
                   DfNail.main.Ck5 = True : DfNail.main.Pr5a = 64 : DfNail.main.Pr5b = 48
                   Fms.FilterCheck()
-                  Assert.Equal({"a.mp4", "b.avi", "f.mp4"}, Keep())
+                  Assert.Equal({"a.mp4", "b.avi", "f.mp4"}, Column(Fms, 1))
                   DfNail.main.Ck2 = True : DfNail.main.Pr2 = 25
                   Fms.FilterCheck()
-                  Assert.Equal({"a.mp4", "f.mp4"}, Keep())
+                  Assert.Equal({"a.mp4", "f.mp4"}, Column(Fms, 1))
                   DfNail.main.Ck1 = True : DfNail.main.Pr1 = "AVI"
                   Fms.FilterCheck()
-                  Assert.Equal({"f.mp4"}, Keep())
+                  Assert.Equal({"f.mp4"}, Column(Fms, 1))
               End Sub)
     End Sub
 End Class

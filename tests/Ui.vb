@@ -141,6 +141,11 @@ Module Ui
         DfNail.main.Ck4 = False : DfNail.main.Ck5 = False
     End Sub
 
+    ''' <summary>One column of the list, row by row (1 file name, 2 full path, 8 status).</summary>
+    Public Function Column(ByVal Fms As DfNail.ShowView, ByVal N As Integer) As String()
+        Return Fms.ListView1.Items.Cast(Of ListViewItem).Select(Function(R) R.SubItems(N).Text).ToArray()
+    End Function
+
     ''' <summary>The list's rows as text: each row's columns joined by "|".</summary>
     Public Function Rows(ByVal Fms As DfNail.ShowView) As String()
         Return Fms.ListView1.Items.Cast(Of ListViewItem).Select(Function(R) String.Join("|", R.SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(C) C.Text))).ToArray()
