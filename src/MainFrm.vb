@@ -402,6 +402,7 @@ Public Class MainFrm
         Try
             main.EvCan = True
             main.Fms.GoFilter()
+            main.Fms.ReList()
         Catch ex As Exception
         Finally
             main.EvCan = False

@@ -367,7 +367,9 @@ Public Class Samnail
     Private Sub ToolStripMenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem2.Click
         Try
             EvCan = True
+            LvSelect()
             Fms.GoFilter()
+            Fms.SmList(NowPos)
         Catch ex As Exception
 
         Finally

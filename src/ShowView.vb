@@ -174,8 +174,11 @@ Public Class ShowView
                     RdStr(5) = LItem.SubItems(7).Text
                     RdStr(6) = .CrTime
                     FilterCheck()
-                    ' A row the filter removed is not captured, and the next row now stands at i.
-                    If LItem.ListView Is Nothing Then i -= 1 : Continue For
+                    ' FilterCheck can remove rows above i as well, so the loop goes on from where LItem
+                    ' now stands. A removed LItem is not captured, and the loop starts again from the
+                    ' top, where done rows are skipped by their status.
+                    If LItem.ListView Is Nothing Then i = -1 : Continue For
+                    i = LItem.Index
                     '保存先ファイル名の取得(0が型,1-3が写真名）
                     GetSubFileName(NmStr, SaveF, Dlt(0), Dlt(1), Dlt(2))
                     '画像を取得処理を各３枚
@@ -300,6 +303,8 @@ Public Class ShowView
 Mtst:
                 Next
             End With
+            ' Rows read from saved records are judged here, as they never reach the capture.
+            FilterCheck()
 
             ToolStripStatusLabel1.Text = "取り込みが終了しました。"
             ' Elapsed time counts from when the caller started Tme, so it includes listing the
@@ -2233,7 +2238,7 @@ Pst:        With .Items(i)
 
         End Try
         Try
-            Sfm.Dispose()
+            Sfm.Close()
             Snw.Checked = False
         Catch ex As Exception
 
@@ -2275,7 +2280,7 @@ Pst:        With .Items(i)
 
         End Try
         Try
-            Sfm.Dispose()
+            Sfm.Close()
             Snw.Checked = False
         Catch ex As Exception
 
@@ -2301,6 +2306,8 @@ Pst:        With .Items(i)
             ReList()
             Frm.Show()
         End If
+        ReWinP = False
+        ReWinS = False
     End Sub
     ''' <summary>
     ''' Builds Ps, the pairwise table the sorts use, and sets PsFg. It returns False when the list
@@ -2957,8 +2964,8 @@ Pst:        With .Items(i)
         File.WriteAllBytes(LpsName, WPath)
 
         ' The cover image goes to the path chosen in the dialog, beside the new folder rather than
-        ' inside it.
-        File.Copy(EPath(IndexX + 1), FjPath2)
+        ' inside it. The dialog has already asked before overwriting.
+        File.Copy(EPath(IndexX + 1), FjPath2, True)
 
     End Sub
 

@@ -125,8 +125,9 @@ System.IO.Path.Combine(System.Windows.Forms.Application.StartupPath, "D3Pic")
             Exit Function
         End If
 
-        ' Both sides are normalised first, so ".MP4" matches "mp4".
-        Dim AC As String = CExt(Std)
+        ' Std is a full path, so its extension is compared. Both sides are normalised first, so
+        ' ".MP4" matches "mp4".
+        Dim AC As String = CExt(Path.GetExtension(Std))
         Dim MC As String = CExt(Pr1)
         If AC = MC Then
             H_Dot = True

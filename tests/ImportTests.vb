@@ -112,6 +112,42 @@ Public Class ImportTests
     End Sub
 
     <Fact>
+    Public Sub FilesChosenOrDroppedPassTheExtensionFilterByTheirExtension()
+        Dim C1 As String = Clip(Path.Combine(Dir, "c1.mp4")), C2 As String = Clip(Path.Combine(Dir, "c2.mp4"))
+        Clip(Path.Combine(Dir, "b.avi"))
+        Start(Sub(Fms)
+                  DfNail.main.Ck1 = True
+                  DfNail.main.Pr1 = ".mp4"
+                  Fms.OpenFileDialog1.InitialDirectory = Dir
+                  Steps(Choose(Fms.OpenFileDialog1, """b.avi"" ""c1.mp4"""))
+                  Fms.ファイルよりToolStripMenuItem.PerformClick()
+                  Drop(Fms, C2)
+                  Assert.Equal({C1, C2}, Column(Fms, 2))
+                  Assert.Equal({"取り込み完了", "取り込み完了"}, Column(Fms, 8))
+              End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AFolderImportWithAFilterOnCapturesEveryNewRowAndEndsFiltered()
+        Dim Old() As String = {Clip(Path.Combine(Dir, "a1.mp4")), Clip(Path.Combine(Dir, "a2.avi"), 30), Clip(Path.Combine(Dir, "z.mp4"))}
+        For Each N As String In {"n1.mp4", "n2.avi", "n3.avi"}
+            Clip(Path.Combine(Dir, N), If(N.EndsWith(".avi"), 30, 25))
+        Next
+        Start(Sub(Fms)
+                  DfNail.main.Sz = 32
+                  Drop(Fms, Old)
+                  Fms.全てToolStripMenuItem.PerformClick()
+                  DfNail.main.Ck2 = True
+                  DfNail.main.Pr2 = 30
+                  Fms.FolderBrowserDialog1.SelectedPath = Dir
+                  Steps(Choose(Fms.FolderBrowserDialog1))
+                  Fms.フォルダよりToolStripMenuItem.PerformClick()
+                  Assert.Equal({"a2.avi", "n2.avi", "n3.avi"}, Column(Fms, 1))
+                  Assert.Equal({"既存のファイルを使用します。", "取り込み完了", "取り込み完了"}, Column(Fms, 8))
+              End Sub)
+    End Sub
+
+    <Fact>
     Public Sub ImagesAreDeletedRecapturedAndTakenByHand()
         Dim C1 As String = Clip(Path.Combine(Dir, "c1.mp4"))
         Start(Sub(Fms)

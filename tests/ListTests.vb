@@ -171,4 +171,25 @@ Public Class ListTests
                   Assert.False(File.Exists(C(1)))
               End Sub)
     End Sub
+
+    <Fact>
+    Public Sub APlaylistOntoAnExistingPictureOverwritesItOnceTheUserAgrees()
+        Dim C() As String = Clips(1)
+        Start(Sub(Fms)
+                  Drop(Fms, C)
+                  SelectRows(Fms, 0)
+                  Fms.SaveFileDialog1.InitialDirectory = Dir
+                  Steps(Choose(Fms.SaveFileDialog1, Path.Combine(Dir, "cover.jpg")))
+                  Fms.中間のイメージを使用ToolStripMenuItem.PerformClick()
+                  Steps(Sub()
+                            ' The dialog asks before overwriting, inside the click on its button.
+                            Steps(Answer(DialogResult.OK))
+                            Choose(Fms.SaveFileDialog1, Path.Combine(Dir, "cover.jpg"))()
+                        End Sub)
+                  Fms.最後のイメージを使用ToolStripMenuItem.PerformClick()
+                  Assert.Single(Answered)
+                  Assert.Equal(File.ReadAllBytes(Pic(C(0), "_E.bmp")), File.ReadAllBytes(Path.Combine(Dir, "cover.jpg")))
+                  Assert.True(File.Exists(Path.Combine(Dir, "cover(1)", "cover.wpl")))
+              End Sub)
+    End Sub
 End Class

@@ -151,12 +151,9 @@ Module Ui
         Return Fms.ListView1.Items.Cast(Of ListViewItem).Select(Function(R) String.Join("|", R.SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(C) C.Text))).ToArray()
     End Function
 
-    ''' <summary>The open form of this type, as the program showed it.</summary>
+    ''' <summary>The newest open form of this type, as the program showed it.</summary>
     Public Function Open(Of F As Form)() As F
-        For Each Fo As Form In Application.OpenForms
-            If TypeOf Fo Is F Then Return DirectCast(Fo, F)
-        Next
-        Return Nothing
+        Return Application.OpenForms.OfType(Of F)().LastOrDefault()
     End Function
 
     ''' <summary>Starts the program as a user does and runs Act in its main window, which then closes.</summary>
@@ -170,9 +167,13 @@ Module Ui
                       DfNail.main.Fms.Close()
                   End Try
               End Sub)
-        ' A window nobody answers fails the test instead of holding the run.
+        ' A window nobody answers fails the test instead of holding the run. A loop Abort cannot
+        ' end, as that of a form disposed inside its own dialog, ends the run.
         Dim Dog As New Timer With {.Interval = 120000}
-        AddHandler Dog.Tick, Sub() Abort(New TimeoutException("The program's windows were still open"))
+        AddHandler Dog.Tick, Sub()
+                                 If Failure IsNot Nothing Then Console.Error.WriteLine(Failure) : Environment.Exit(1)
+                                 Abort(New TimeoutException("The program's windows were still open"))
+                             End Sub
         Dog.Start()
         DfNail.main.Main(New String() {})
         Dog.Dispose()

@@ -40,6 +40,78 @@ Public Class ViewTests
               End Sub)
     End Sub
 
+    ''' <summary>
+    ''' In the newest thumbnail window: opens its menu as a right-click does, picks Item and sorts
+    ''' from it through Menu; After runs in the thumbnail window the sort opens.
+    ''' </summary>
+    Private Shared Function SortFrom(ByVal Item As Integer, ByVal Menu As Func(Of DfNail.Samnail, ToolStripMenuItem), ByVal After As Action) As Action
+        Return Sub()
+                   Dim Sfm As DfNail.Samnail = Open(Of DfNail.Samnail)()
+                   Sfm.ContextMenuStrip1.Show(Sfm.ListView1, Point.Empty)
+                   Sfm.ContextMenuStrip1.Close()
+                   Sfm.ListView1.Items(Item).Selected = True
+                   Steps(Answer(DialogResult.OK), After)
+                   Menu(Sfm).PerformClick()
+               End Sub
+    End Function
+
+    <Fact>
+    Public Sub SortsFromTheThumbnailWindowReopenItSortedAndCloseBackToTheList()
+        Start(Sub(Fms)
+                  DfNail.main.Sz = 32
+                  Drop(Fms, Clips)
+                  Fms.ListView1.Items(0).Selected = True
+                  Steps(SortFrom(2, Function(S) S.全てのアイテムを並べ替えるToolStripMenuItem, SortFrom(3, Function(S) S.TryToolStripMenuItem, _
+                        Sub()
+                            Dim Sfm As DfNail.Samnail = Open(Of DfNail.Samnail)()
+                            Sfm.ContextMenuStrip1.Show(Sfm.ListView1, Point.Empty)
+                            Sfm.ContextMenuStrip1.Close()
+                            Assert.Equal(Column(Fms, 1), Sfm.ListView1.Items.Cast(Of ListViewItem).Select(Function(I) I.Text).ToArray())
+                            Sfm.Close()
+                        End Sub)))
+                  Fms.Snw.PerformClick()
+                  Assert.True(Fms.Visible)
+                  Assert.Equal("c3.mp4", Column(Fms, 1)(0))
+                  Assert.Equal("基点です", Fms.ListView1.Items(3).SubItems(8).Text)
+              End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ThumbnailAndPreviewFiltersStartFromTheirItemAndShowOnlyTheRowsLeft()
+        Dim B As String = Clip(Path.Combine(Dir, "b.avi"), 30)
+        Start(Sub(Fms)
+                  DfNail.main.Sz = 32
+                  Drop(Fms, Clips)
+                  Drop(Fms, B)
+                  Fms.ListView1.Items(0).Selected = True
+                  Steps(Sub()
+                            Dim Sfm As DfNail.Samnail = Open(Of DfNail.Samnail)()
+                            Sfm.ListView1.Items(5).Selected = True
+                            Steps(Sub()
+                                      Dim Fl As DfNail.J_Filter = Open(Of DfNail.J_Filter)()
+                                      Assert.Equal(".avi", Fl.T1.Text)
+                                      Fl.Button1.PerformClick()
+                                  End Sub)
+                            Sfm.ToolStripMenuItem2.PerformClick()
+                            Assert.Equal({"b.avi"}, Sfm.ListView1.Items.Cast(Of ListViewItem).Select(Function(I) I.Text))
+                            Sfm.Close()
+                        End Sub)
+                  Fms.Snw.PerformClick()
+
+                  Fms.フィルタを初期値に戻すToolStripMenuItem.PerformClick()
+                  Drop(Fms, Clips)
+                  Fms.ListView1.SelectedItems.Clear()
+                  Fms.ListView1.Items(1).Selected = True
+                  Fms.TstToolStripMenuItem.PerformClick()
+                  Dim Frm As DfNail.MainFrm = Open(Of DfNail.MainFrm)()
+                  Steps(Sub() Open(Of DfNail.J_Filter)().Button1.PerformClick())
+                  Frm.ToolStripMenuItem2.PerformClick()
+                  Assert.Equal({-1, -1, 0, 1, 2}, Frm.Ix)
+                  Assert.Equal("c1.mp4", Frm.Lb(2).Text)
+                  Frm.Close()
+              End Sub)
+    End Sub
+
     <Fact>
     Public Sub ImagePreviewShowsTheRowsAroundTheSelectionAndOpensTheSnapshot()
         Start(Sub(Fms)
@@ -68,6 +140,23 @@ Public Class ViewTests
                   Assert.Same(Frm.PictureBox9.Image, Sf.PictureBox3.Image)
                   Frm.Close()
                   Assert.False(Fms.TstToolStripMenuItem.Checked)
+              End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub APartSortFromThePreviewDoesNotBringItBackOnALaterSort()
+        Start(Sub(Fms)
+                  DfNail.main.Sz = 32
+                  Drop(Fms, Clips)
+                  Fms.ListView1.Items(1).Selected = True
+                  Fms.TstToolStripMenuItem.PerformClick()
+                  Steps(Answer(DialogResult.OK))
+                  Open(Of DfNail.MainFrm)().選択したアイテム以降のみ並べ替えるToolStripMenuItem.PerformClick()
+                  Open(Of DfNail.MainFrm)().Close()
+                  Fms.ListView1.Items(0).Selected = True
+                  Steps(Answer(DialogResult.OK))
+                  Fms.全てのアイテムを並べ替えるToolStripMenuItem.PerformClick()
+                  Assert.Null(Open(Of DfNail.MainFrm)())
               End Sub)
     End Sub
 
