@@ -17,7 +17,8 @@ Public Class MainFrm
         Try
             For i = 0 To Pb.Length - 1
                 With Pb(i)
-                    If .Image IsNot Nothing Then .Image.Dispose()
+                    ' A disposed image left in the box could not be painted, so the box is emptied too.
+                    If .Image IsNot Nothing Then .Image.Dispose() : .Image = Nothing
                     .ContextMenuStrip = ContextMenuStrip1
                 End With
             Next
@@ -56,6 +57,9 @@ Public Class MainFrm
     End Sub
 
     Private Sub MainFrm_MouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseWheel
+        ' EvCan blocks re-entry while another handler is changing the list or the layout. It is
+        ' checked before Try, so Finally does not clear the flag that handler still holds.
+        If main.EvCan = True Then Exit Sub
         Try
             Dim Dt As Single                '上下数量
             Dim SltIx As Integer            '選択アイテムインデックス
@@ -64,8 +68,6 @@ Public Class MainFrm
             'ホイールの回転量取得
             Dt = e.Delta
 
-            ' EvCan blocks re-entry while another handler is changing the list or the layout.
-            If main.EvCan = True Then Exit Sub
             main.dbi += 1
             main.EvCan = True
 
@@ -233,9 +235,9 @@ Public Class MainFrm
     End Sub
 
     Private Sub MainFrm_SizeChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.SizeChanged
+        '再配置中は外す
+        If main.EvCan = True Then Exit Sub
         Try
-            '再配置中は外す
-            If main.EvCan = True Then Exit Sub
             main.EvCan = True
             Call Scg()
         Catch ex As Exception
@@ -470,6 +472,7 @@ Public Class MainFrm
             Sf.Show()
 
         Catch ex As Exception
+            main.ErrMsg(ex.Message)
         End Try
     End Sub
 

@@ -87,6 +87,9 @@ Public Class RunMov
     Private Sub ResetOcx()
         '再生オブジェクトのリセット
         On Error Resume Next
+        ' The graph playing so far is stopped and its video window let go before it is dropped.
+        Mc.Stop()
+        vw.Owner = 0
 
         bv = Nothing
         vw = Nothing
@@ -254,6 +257,8 @@ Public Class RunMov
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Try
             mGrp.Run()
+            ' A tick that saw Pause or Stop may have left the timer off.
+            Timer1.Enabled = True
         Catch ex As Exception
             NextMovie()
         Finally

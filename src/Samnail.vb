@@ -196,8 +196,8 @@ Public Class Samnail
     End Sub
     ''' <summary>
     ''' Ctrl plus the wheel resizes by the absolute Delta divided by 4, so one notch of 120 gives a
-    ''' step of 30, the same as the menu. SmList runs only when the new size lies inside 30 to 256,
-    ''' and a size outside that range is clamped and stored.
+    ''' step of 30, the same as the menu. A size outside 30 to 256 is clamped, and SmList rebuilds
+    ''' the thumbnails at the new size either way.
     ''' </summary>
     Private Sub ListView1_MouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ListView1.MouseWheel
         Try
@@ -215,9 +215,11 @@ Public Class Samnail
                 End If
                 If H_Size > 256 Then
                     H_Size = 256
+                    Fms.SmList(NowPos)
                 Else
                     If H_Size < 30 Then
                         H_Size = 30
+                        Fms.SmList(NowPos)
                     Else
                         Fms.SmList(NowPos)
                     End If
@@ -291,7 +293,7 @@ Public Class Samnail
                     Dim j As Integer = .SelectedItems(i).Index
                     bl(j) = True
                 Next
-                Dim al(.Items.Count - cnt) As Integer
+                Dim al(.Items.Count - cnt - 1) As Integer
                 cnt = 0
                 For i As Integer = 0 To .Items.Count - 1
                     If bl(i) = False Then
@@ -398,6 +400,7 @@ Public Class Samnail
             .Te.Text = lvi.SubItems(7).Text
         End With
         pp.ShowDialog()
+        pp.Dispose()
     End Sub
 
     ''' <summary>

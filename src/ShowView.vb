@@ -14,7 +14,7 @@ Imports System.IO
 Public Class ShowView
     ''' <summary>
     ''' Abort flag set by Button4. The import wait loop, GetSortItem and both SortItem loops poll
-    ''' it. GetAllImages and GetSortItem clear it on entry.
+    ''' it. GetAllImages, GetSortItem and both SortItems clear it on entry.
     ''' </summary>
     Private Tfg As Boolean
     Private Skfg As Boolean
@@ -310,10 +310,11 @@ Mtst:
             ' Elapsed time counts from when the caller started Tme, so it includes listing the
             ' files.
             ToolStripStatusLabel2.Text = "所要時間:" & Tme.ElapsedMilliseconds / 1000 & " 秒"
-            Fm.Dispose()
         Catch ex As Exception
             MsgBox(ex.ToString)
         Finally
+            ' The capture window and its timer go on every exit, an abort or an error included.
+            Fm.Dispose()
             'フラグを解消
             main.EvCan = False
             Button3.Enabled = False
@@ -452,9 +453,10 @@ Mtst:
 #End Region
 #Region "ShowView_SizeChanged"
     Private Sub ShowView_SizeChanged(sender As Object, e As System.EventArgs) Handles Me.SizeChanged
+        ' EvCan guards against re-entry while the list is being resized. It is checked before Try,
+        ' so Finally does not clear the flag another handler holds.
+        If EvCan Then Exit Sub
         Try
-            ' EvCan guards against re-entry while the list is being resized.
-            If EvCan Then Exit Sub
             EvCan = True
 
             ' The margins leave room for the buttons above the list and the status strip below it.
@@ -702,6 +704,8 @@ Mtst:
     Public Sub ItmErase()
         Dim Cc As Integer
         Dim Fc As Integer
+        ' Rows are removed, so Ps, indexed by position, is stale.
+        PsFg = False
 
         ' A row counts as failed when KillFile2 or KillFile returns False for its video path. It
         ' then turns red and stays in the list.
@@ -1043,7 +1047,6 @@ Mtst:
             Fld(1) = ""
             Fld(2) = ""
 
-            Dim Fs As FileStream
             Dim StPc As Integer = 0
 
             ' Nothing to do while the preview window is closed.
@@ -1074,17 +1077,16 @@ Mtst:
                         'そのデータの位置（座標）を保存
                         For JcCount As Integer = 0 To 4
                             ' A match on the row index copies images across slots from the
-                            ' snapshot taken above.
+                            ' snapshot taken above, an empty one included. A copied image is
+                            ' taken out of the snapshot, so Finally disposes only images no
+                            ' longer shown.
                             If IxDl(JcCount) = i Then
                                 .Id(StPc).Text = IcDl(JcCount)
                                 .Lb(StPc).Text = LbDl(JcCount)
                                 .Ix(StPc) = IxDl(JcCount)
-                                If Tps(JcCount * 3) IsNot Nothing Then _
-                                    .Pb(StPc * 3).Image = Tps(JcCount * 3)
-                                If Tps(JcCount * 3 + 1) IsNot Nothing Then _
-                                    .Pb((StPc * 3) + 1).Image = Tps(JcCount * 3 + 1)
-                                If Tps(JcCount * 3 + 2) IsNot Nothing Then _
-                                    .Pb((StPc * 3) + 2).Image = Tps(JcCount * 3 + 2)
+                                .Pb(StPc * 3).Image = Tps(JcCount * 3) : Tps(JcCount * 3) = Nothing
+                                .Pb((StPc * 3) + 1).Image = Tps(JcCount * 3 + 1) : Tps(JcCount * 3 + 1) = Nothing
+                                .Pb((StPc * 3) + 2).Image = Tps(JcCount * 3 + 2) : Tps(JcCount * 3 + 2) = Nothing
                                 GoTo NextPc
                             End If
                         Next
@@ -1097,11 +1099,10 @@ Mtst:
                         .Ix(StPc) = i
                         For FCount As Integer = 0 To 2
                             If File.Exists(Fld(FCount)) Then
-                                ' The image is read through a stream rather than Image.FromFile,
-                                ' which keeps the file locked until the image is disposed.
-                                Fs = New FileStream(Fld(FCount), FileMode.Open, FileAccess.Read)
-                                .Pb((StPc * 3) + FCount).Image = Image.FromStream(Fs)
-                                Fs.Close()
+                                ' The image is read through a stream in memory rather than
+                                ' Image.FromFile, which keeps the file locked until the image is
+                                ' disposed; the image keeps reading its stream while it lives.
+                                .Pb((StPc * 3) + FCount).Image = Image.FromStream(New MemoryStream(File.ReadAllBytes(Fld(FCount))))
                             Else
                                 .Pb(StPc * 3 + FCount).Image = Nothing
                             End If
@@ -1213,6 +1214,8 @@ NextPc:
         ' Tk. Ck3 keeps sizes within Pr3a to Pr3b inclusive, Ck4 keeps times within Pr4a to Pr4b,
         ' and Ck5 requires an exact width and height. Ck3 to Ck5 are reached only when Ck1 and Ck2
         ' pass.
+        ' Removing rows makes Ps, indexed by position, stale.
+        PsFg = False
         With ListView1
             Dim i As Integer
             Dim Flt As Single
@@ -1390,6 +1393,8 @@ NextPc:
     ''' 選択アイテムのクリア
     ''' </summary>
     Public Sub ItmClear()
+        ' Rows are removed, so Ps, indexed by position, is stale.
+        PsFg = False
         With ListView1
             If .SelectedItems.Count = 0 Then Exit Sub
             ' SelectedItems(0) is used each time because every Remove shrinks the selection. Ct
@@ -1697,7 +1702,6 @@ Pst:        With .Items(i)
             Dim sw As New Stopwatch
             Dim RnStr(5) As String
             Dim TPath(2) As String
-            Dim FltS As FileStream
 
             Dim Slc() As Integer
             Dim InC As Integer
@@ -1758,9 +1762,8 @@ Pst:        With .Items(i)
                         'データの場所を取得
                         For FCount As Integer = 0 To 2
                             If File.Exists(TPath(FCount)) Then
-                                FltS = New FileStream(TPath(FCount), FileMode.Open, FileAccess.Read)
-                                Frm.Pb(InC + FCount).Image = Image.FromStream(FltS)
-                                FltS.Close()
+                                ' The image keeps reading its stream, so it gets one in memory.
+                                Frm.Pb(InC + FCount).Image = Image.FromStream(New MemoryStream(File.ReadAllBytes(TPath(FCount))))
                             Else
                                 Frm.Pb(InC + FCount).Image = Nothing
                             End If
@@ -1787,11 +1790,14 @@ Pst:        With .Items(i)
                 ErrMsg(ex.ToString)
             End If
         Finally
-            With Frm.Panel1
-                .ScrollControlIntoView(Frm.P4)
-                .ScrollControlIntoView(Frm.P2)
-                .ScrollControlIntoView(Frm.P3)
-            End With
+            ' Frm is Nothing or disposed while the preview is closed.
+            If TstToolStripMenuItem.Checked Then
+                With Frm.Panel1
+                    .ScrollControlIntoView(Frm.P4)
+                    .ScrollControlIntoView(Frm.P2)
+                    .ScrollControlIntoView(Frm.P3)
+                End With
+            End If
             ToolStripStatusLabel1.Text = dbi.ToString
 
             'イベント用フラグの解除
@@ -1826,7 +1832,6 @@ Pst:        With .Items(i)
             Dim STr() As String
             Dim SAs As String
             ReDim STr(3)
-            Dim FltS As FileStream
             Dim ImSCount As Integer
             'ウインドウが存在しなければ中止
             If Snw.Checked = False Then Exit Sub
@@ -1874,9 +1879,8 @@ Pst:        With .Items(i)
                     If File.Exists(SAs) Then
                         ' A missing image leaves the row at ImageIndex -1 with no picture, so
                         ' image indexes do not line up with row indexes.
-                        FltS = New FileStream(SAs, FileMode.Open, FileAccess.Read)
-                        .ImageList1.Images.Add(Image.FromStream(FltS))
-                        FltS.Close()
+                        ' The image keeps reading its stream, so it gets one in memory.
+                        .ImageList1.Images.Add(Image.FromStream(New MemoryStream(File.ReadAllBytes(SAs))))
                         .ListView1.Items(iMCount).ImageIndex = .ImageList1.Images.Count - 1
                     End If
                 Next
@@ -2060,7 +2064,9 @@ Pst:        With .Items(i)
                     End If
                 End If
             Next
-            ' Rows marked "Delete" are removed. The index advances only when a row stays.
+            ' Rows marked "Delete" are removed, which makes Ps stale. The index advances only when
+            ' a row stays.
+            PsFg = False
             i = 0
             While True
                 If .Items(i).SubItems(8).Text = "Delete" Then
@@ -2137,10 +2143,16 @@ Pst:        With .Items(i)
                 Directory.CreateDirectory(MtData)
             End If
             File.Copy(Flps(IndexX + 1), FjPath)
-            FjPath = Path.GetFileName(FjPath)
+            ' The video takes the picture's name with its own extension.
+            FjPath = Path.ChangeExtension(Path.GetFileName(FjPath), Path.GetExtension(Lps))
             FjPath = Path.Combine(MtData, FjPath)
             '元のファイルを移動
             File.Move(Lps, FjPath)
+            ' The row follows the video to its new place.
+            With ListView1.SelectedItems(0)
+                .SubItems(1).Text = Path.GetFileName(FjPath)
+                .SubItems(2).Text = FjPath
+            End With
         Catch ex As Exception
         End Try
     End Sub
@@ -2190,6 +2202,8 @@ Pst:        With .Items(i)
             If GetSortItem() = False Then Exit Sub
         End If
         MaX = 0
+        ' i holds the lowest positive score found so far, so it starts above any score.
+        i = Integer.MaxValue
         For KpX = 0 To ListView1.Items.Count - 1
             For KpY = 0 To ListView1.Items.Count - 1
                 If Ps(KpX, KpY) < i AndAlso Ps(KpX, KpY) > 0 Then
@@ -2438,6 +2452,8 @@ Pst:        With .Items(i)
         Dim MaxK As Integer
 
         Dim Maxfg As Integer
+        ' A 中断 of an earlier sort does not stop this one.
+        Tfg = False
         Try
             With ListView1
                 MaxY = .Items.Count - 1
@@ -2472,7 +2488,8 @@ Pst:        With .Items(i)
                             MaxK = ForCount
                         End If
                         Application.DoEvents()
-                        If Tfg Then Exit Sub
+                        ' A 中断 ends the chain; the rows not placed yet still go back, in red.
+                        If Tfg Then Exit While
                     Next
                     If MaxK = -1 Then Exit While
                     Dtf = .Items.Add(el(MaxK))
@@ -2501,6 +2518,8 @@ Pst:        With .Items(i)
                     End If
                 Next
                 ReList()
+                ' ReNom reads the old numbers in column 0, so it runs before ListWid renumbers.
+                ReNom()
                 ListWid()
             End With
         Catch ex As Exception
@@ -2543,6 +2562,8 @@ Pst:        With .Items(i)
         Dim MaxY As Integer
         Dim MaxK As Integer
         Dim Maxfg As Integer
+        ' A 中断 of an earlier sort does not stop this one.
+        Tfg = False
         Try
             With ListView1
                 MaxY = .Items.Count - 1
@@ -2574,7 +2595,8 @@ Pst:        With .Items(i)
                             MaxK = ForCount
                         End If
                         Application.DoEvents()
-                        If Tfg Then Exit Sub
+                        ' A 中断 ends the chain; the rows not placed yet still go back, in red.
+                        If Tfg Then Exit While
                     Next
                     If MaxK = -1 Then Exit While
                     Dtf = .Items.Add(el(MaxK))
@@ -2602,6 +2624,8 @@ Pst:        With .Items(i)
                     End If
                 Next
                 ReList()
+                ' ReNom reads the old numbers in column 0, so it runs before ListWid renumbers.
+                ReNom()
                 ListWid()
             End With
         Catch ex As Exception

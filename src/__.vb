@@ -28,7 +28,6 @@ Public Class 再生
 
         Pc(0).BackColor = Color.Red   'デフォルトのキャプチャ先を設定する
 
-        Dim Fs As System.IO.FileStream = Nothing 'イメージサムネイルを表示する
         Dim flName(2) As String
         flName(0) = ""
         flName(1) = ""
@@ -37,11 +36,9 @@ Public Class 再生
         Call GetSubFileName(PlayName, "", flName(0), flName(1), flName(2))
         For i = 0 To 2
             If System.IO.File.Exists(flName(i)) Then
-                Fs = New System.IO.FileStream(flName(i), _
-                                System.IO.FileMode.Open, _
-                                System.IO.FileAccess.Read)
-                Pc(i).Image = System.Drawing.Image.FromStream(Fs)
-                Fs.Close()
+                ' The image keeps reading its stream, so it gets one in memory; the file itself is
+                ' closed at once.
+                Pc(i).Image = System.Drawing.Image.FromStream(New System.IO.MemoryStream(System.IO.File.ReadAllBytes(flName(i))))
                 ' AxBmp holds its own copy, which is the image that is saved or exported.
                 AxBmp(i) = New Bitmap(Pc(i).Image)
             End If
@@ -51,6 +48,8 @@ Public Class 再生
 
     Private Sub 再生_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         On Error Resume Next
+        ' The graph is stopped and its video window let go before the owner window goes.
+        Mc.Stop() : vw.Owner = 0 : vw = Nothing
         bv = Nothing : Ev = Nothing : Mc = Nothing : Mp = Nothing : mGrp = Nothing
     End Sub
 
@@ -162,33 +161,39 @@ Public Class 再生
 
     Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
 
+        ' A failed grab leaves the slot and its box with the frame they had.
+        Dim pBuffer As IntPtr
         Try
-            ' The slot is emptied first, so a failed grab leaves it Nothing rather than holding
-            ' the old frame.
-            AxBmp(SlBmp) = Nothing     '選択領域にイメージを保存する
             Dim fow As QuartzTypeLib.IBasicVideo2 = mGrp
             Dim CaptureGraph As main.IBasicVideo2dotNET = mGrp
             Dim pBufferSize As Integer
             ' The first call, with IntPtr.Zero, only reports the buffer size needed.
             CaptureGraph.GetCurrentImage(pBufferSize, IntPtr.Zero)
 
-            Dim pBuffer As IntPtr = Runtime.InteropServices.Marshal.AllocHGlobal(pBufferSize)
+            pBuffer = Runtime.InteropServices.Marshal.AllocHGlobal(pBufferSize)
             CaptureGraph.GetCurrentImage(pBufferSize, pBuffer)
             Dim bmp As Bitmap
-            ' GetCurrentImage returns a bottom-up DIB, so the last 4*width bytes are the top row.
-            ' A negative stride makes GDI+ step back one row at a time. For example, width 320
-            ' gives stride -1280 and a start of pBuffer + pBufferSize - 1280. This assumes 32 bits
-            ' per pixel.
+            ' GetCurrentImage returns a bottom-up DIB, so the last row of the buffer is the top
+            ' row. A negative stride makes GDI+ step back one row at a time. The header's bit
+            ' count (offset 14) gives 24 or 32 bits per pixel, and rows are padded to 4 bytes. For
+            ' example, width 320 at 32 bits gives stride -1280 and a start of pBuffer +
+            ' pBufferSize - 1280.
+            Dim Bits As Integer = Runtime.InteropServices.Marshal.ReadInt16(pBuffer, 14)
+            Dim Stride As Integer = ((fow.SourceWidth * Bits + 31) \ 32) * 4
             bmp = New Bitmap(fow.SourceWidth, _
                 fow.SourceHeight, _
-                -4 * fow.SourceWidth, _
-                Imaging.PixelFormat.Format32bppRgb, _
-                New IntPtr(pBuffer.ToInt64() + (pBufferSize - 4 * fow.SourceWidth)))
+                -Stride, _
+                If(Bits = 24, Imaging.PixelFormat.Format24bppRgb, Imaging.PixelFormat.Format32bppRgb), _
+                New IntPtr(pBuffer.ToInt64() + (pBufferSize - Stride)))
             ' bmp still reads from pBuffer, so its pixels must be copied here before FreeHGlobal.
             ' Freeing first would leave bmp pointing at released memory.
+            Dim Old As Bitmap = AxBmp(SlBmp)
             AxBmp(SlBmp) = New Bitmap(bmp, New Size(VdW, VdH))
+            bmp.Dispose()
             Runtime.InteropServices.Marshal.FreeHGlobal(pBuffer)
+            pBuffer = IntPtr.Zero
             Pc(SlBmp).Image = AxBmp(SlBmp)
+            If Old IsNot Nothing Then Old.Dispose()
             ' The capture slot cycles 0→1→2→0, and red marks the next slot. Filling slot 2 offers
             ' to save all three.
             Select Case SlBmp
@@ -201,7 +206,7 @@ Public Class 再生
 
             End Select
         Catch ex As Exception
-
+            Runtime.InteropServices.Marshal.FreeHGlobal(pBuffer)
         End Try
 
     End Sub

@@ -34,6 +34,8 @@ Public Class 再生実験
 
     Private Sub 再生実験_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         On Error Resume Next
+        ' The graph is stopped and its video window let go before the owner window goes.
+        Mc.Stop() : vw.Owner = 0 : vw = Nothing
         bv = Nothing
         Ev = Nothing
         Mc = Nothing
@@ -48,6 +50,8 @@ Public Class 再生実験
 
     Private Sub ResetRes()
         On Error Resume Next
+        ' Mc and vw still belong to the previous file's graph, which is stopped and let go here.
+        Mc.Stop() : vw.Owner = 0
         bv = Nothing
         Ev = Nothing
         Mc = Nothing
@@ -152,17 +156,23 @@ Public Class 再生実験
             Hd = Marshal.AllocHGlobal(BufSize)
             Bv2_x.GetCurrentImage(BufSize, Hd)
             ' DirectShow returns a bottom-up DIB with its header first, so the scan pointer starts
-            ' at the last row and the stride is negative. For example, at 640 pixels wide and 4
-            ' bytes per pixel the stride is -2560 and the last row starts 2560 bytes before the
-            ' end of the buffer.
-            BmpTmp = New Bitmap(Bv2.SourceWidth, Bv2.SourceHeight, -4 * Bv2.SourceWidth, _
-                                PixelFormat.Format32bppRgb, CType(CLng(Hd) + (BufSize - 4 * Bv2.SourceWidth), IntPtr))
+            ' at the last row and the stride is negative. The header's bit count (offset 14) gives
+            ' 24 or 32 bits per pixel, and each row is padded to 4 bytes. For example, at 640
+            ' pixels wide and 4 bytes per pixel the stride is -2560 and the last row starts 2560
+            ' bytes before the end of the buffer.
+            Dim Bits As Integer = Marshal.ReadInt16(Hd, 14)
+            Dim Stride As Integer = ((Bv2.SourceWidth * Bits + 31) \ 32) * 4
+            BmpTmp = New Bitmap(Bv2.SourceWidth, Bv2.SourceHeight, -Stride, _
+                                If(Bits = 24, PixelFormat.Format24bppRgb, PixelFormat.Format32bppRgb), CType(CLng(Hd) + (BufSize - Stride), IntPtr))
             ' BmpTmp reads the unmanaged buffer directly, so this scaled copy has to be made
             ' before the buffer is freed.
             AxBmp = New Bitmap(BmpTmp, New Size(VdW, VdH))
+            BmpTmp.Dispose()
             Marshal.FreeHGlobal(Hd)
             Return True
         Catch ex As Exception
+            ' Hd is still IntPtr.Zero when the failure came before the buffer was taken.
+            Marshal.FreeHGlobal(Hd)
             Return False
         End Try
     End Function

@@ -687,10 +687,13 @@ loopA:
             End If
 
             'ビットマップファイルを開く
-            Dim Up As New System.IO.FileStream(FileN, System.IO.FileMode.Open, System.IO.FileAccess.Read)
-            'RGB変換ファイルを読み込み
-            Dim bmp1 As New System.Drawing.Bitmap(System.Drawing.Image.FromStream(Up))
-            Up.Close()
+            Dim bmp1 As System.Drawing.Bitmap
+            ' Using closes the stream and frees the decoded image even when decoding fails.
+            Using Up As New System.IO.FileStream(FileN, System.IO.FileMode.Open, System.IO.FileAccess.Read), _
+                  Im As System.Drawing.Image = System.Drawing.Image.FromStream(Up)
+                'RGB変換ファイルを読み込み
+                bmp1 = New System.Drawing.Bitmap(Im)
+            End Using
 
             'サイズ取得
             Dim i As Integer
@@ -909,40 +912,41 @@ loopA:
 
     ''' <summary>
     ''' Members must stay in the interface's vtable order. PreserveSig returns each HRESULT as the
-    ''' Integer result instead of raising an exception.
+    ''' Integer result instead of raising an exception, and each value read comes back through a ByRef
+    ''' Out parameter.
     ''' </summary>
     <ComImport(), ComVisible(True), Guid("329bb360-f6ea-11d1-9038-00a0c9697298"), _
      InterfaceType(ComInterfaceType.InterfaceIsDual)> _
     Public Interface IBasicVideo2dotNET
-        <PreserveSig()> Function AvgTimePerFrame(<Out()> ByVal pAvgTimePerFrame As Double) As Integer
-        <PreserveSig()> Function BitRate(<Out()> ByVal pBitRate As Integer) As Integer
-        <PreserveSig()> Function BitErrorRate(<Out()> ByVal pBitRate As Integer) As Integer
-        <PreserveSig()> Function VideoWidth(<Out()> ByVal pVideoWidth As Integer) As Integer
-        <PreserveSig()> Function VideoHeight(<Out()> ByVal pVideoHeight As Integer) As Integer
+        <PreserveSig()> Function AvgTimePerFrame(<Out()> ByRef pAvgTimePerFrame As Double) As Integer
+        <PreserveSig()> Function BitRate(<Out()> ByRef pBitRate As Integer) As Integer
+        <PreserveSig()> Function BitErrorRate(<Out()> ByRef pBitRate As Integer) As Integer
+        <PreserveSig()> Function VideoWidth(<Out()> ByRef pVideoWidth As Integer) As Integer
+        <PreserveSig()> Function VideoHeight(<Out()> ByRef pVideoHeight As Integer) As Integer
         <PreserveSig()> Function put_SourceLeft(ByVal SourceLeft As Integer) As Integer
-        <PreserveSig()> Function get_SourceLeft(<Out()> ByVal pSourceLeft As Integer) As Integer
+        <PreserveSig()> Function get_SourceLeft(<Out()> ByRef pSourceLeft As Integer) As Integer
         <PreserveSig()> Function put_SourceWidth(ByVal SourceWidth As Integer) As Integer
-        <PreserveSig()> Function get_SourceWidth(<Out()> ByVal pSourceWidth As Integer) As Integer
+        <PreserveSig()> Function get_SourceWidth(<Out()> ByRef pSourceWidth As Integer) As Integer
         <PreserveSig()> Function put_SourceTop(ByVal SourceTop As Integer) As Integer
-        <PreserveSig()> Function get_SourceTop(<Out()> ByVal pSourceTop As Integer) As Integer
+        <PreserveSig()> Function get_SourceTop(<Out()> ByRef pSourceTop As Integer) As Integer
         <PreserveSig()> Function put_SourceHeight(ByVal SourceHeight As Integer) As Integer
-        <PreserveSig()> Function get_SourceHeight(<Out()> ByVal pSourceHeight As Integer) As Integer
+        <PreserveSig()> Function get_SourceHeight(<Out()> ByRef pSourceHeight As Integer) As Integer
         <PreserveSig()> Function put_DestinationLeft(ByVal DestinationLeft As Integer) As Integer
-        <PreserveSig()> Function get_DestinationLeft(<Out()> ByVal pDestinationLeft As Integer) As Integer
+        <PreserveSig()> Function get_DestinationLeft(<Out()> ByRef pDestinationLeft As Integer) As Integer
         <PreserveSig()> Function put_DestinationWidth(ByVal DestinationWidth As Integer) As Integer
-        <PreserveSig()> Function get_DestinationWidth(<Out()> ByVal pDestinationWidth As Integer) As Integer
+        <PreserveSig()> Function get_DestinationWidth(<Out()> ByRef pDestinationWidth As Integer) As Integer
         <PreserveSig()> Function put_DestinationTop(ByVal DestinationTop As Integer) As Integer
-        <PreserveSig()> Function get_DestinationTop(<Out()> ByVal pDestinationTop As Integer) As Integer
+        <PreserveSig()> Function get_DestinationTop(<Out()> ByRef pDestinationTop As Integer) As Integer
         <PreserveSig()> Function put_DestinationHeight(ByVal DestinationHeight As Integer) As Integer
-        <PreserveSig()> Function get_DestinationHeight(<Out()> ByVal pDestinationHeight As Integer) As Integer
+        <PreserveSig()> Function get_DestinationHeight(<Out()> ByRef pDestinationHeight As Integer) As Integer
         <PreserveSig()> Function SetSourcePosition(ByVal left As Integer, ByVal top As Integer, ByVal width As Integer, ByVal height As Integer) As Integer
-        <PreserveSig()> Function GetSourcePosition(<Out()> ByVal left As Integer, <Out()> ByVal top As Integer, <Out()> ByVal width As Integer, <Out()> ByVal height As Integer) As Integer
+        <PreserveSig()> Function GetSourcePosition(<Out()> ByRef left As Integer, <Out()> ByRef top As Integer, <Out()> ByRef width As Integer, <Out()> ByRef height As Integer) As Integer
         <PreserveSig()> Function SetDefaultSourcePosition() As Integer
         <PreserveSig()> Function SetDestinationPosition(ByVal left As Integer, ByVal top As Integer, ByVal width As Integer, ByVal height As Integer) As Integer
-        <PreserveSig()> Function GetDestinationPosition(<Out()> ByVal left As Integer, <Out()> ByVal top As Integer, <Out()> ByVal width As Integer, <Out()> ByVal height As Integer) As Integer
+        <PreserveSig()> Function GetDestinationPosition(<Out()> ByRef left As Integer, <Out()> ByRef top As Integer, <Out()> ByRef width As Integer, <Out()> ByRef height As Integer) As Integer
         <PreserveSig()> Function SetDefaultDestinationPosition() As Integer
-        <PreserveSig()> Function GetVideoSize(<Out()> ByVal pWidth As Integer, <Out()> ByVal pHeight As Integer) As Integer
-        <PreserveSig()> Function GetVideoPaletteEntries(ByVal StartIndex As Integer, ByVal Entries As Integer, <Out()> ByVal pRetrieved As Integer, ByVal pPalette As IntPtr) As Integer
+        <PreserveSig()> Function GetVideoSize(<Out()> ByRef pWidth As Integer, <Out()> ByRef pHeight As Integer) As Integer
+        <PreserveSig()> Function GetVideoPaletteEntries(ByVal StartIndex As Integer, ByVal Entries As Integer, <Out()> ByRef pRetrieved As Integer, ByVal pPalette As IntPtr) As Integer
         ''' <summary>
         ''' In DirectShow, a call with a zero pointer returns the needed size in pBufferSize. Call
         ''' again with a buffer of that size.
@@ -950,7 +954,7 @@ loopA:
         <PreserveSig()> Function GetCurrentImage(ByRef pBufferSize As Integer, ByVal pDIBImage As IntPtr) As Integer
         <PreserveSig()> Function IsUsingDefaultSource() As Integer
         <PreserveSig()> Function IsUsingDefaultDestination() As Integer
-        <PreserveSig()> Function GetPreferredAspectRatio(<Out()> ByVal plAspectX As Integer, <Out()> ByVal plAspectY As Integer) As Integer
+        <PreserveSig()> Function GetPreferredAspectRatio(<Out()> ByRef plAspectX As Integer, <Out()> ByRef plAspectY As Integer) As Integer
     End Interface
 
 End Module

@@ -184,27 +184,35 @@ Namespace Global.QuartzTypeLib
         End Function
 
         ' The other members of IBasicVideo2dotNET are not called; each group of one signature shares a body.
-        Private Function NotCalled(ByVal Value As Double) As Integer Implements Global.DfNail.main.IBasicVideo2dotNET.AvgTimePerFrame
+        Private Function NotCalledOut(ByRef Value As Double) As Integer Implements Global.DfNail.main.IBasicVideo2dotNET.AvgTimePerFrame
+            Return &H80004001
+        End Function
+
+        Private Function NotCalledOut(ByRef Value As Integer) As Integer Implements _
+            Global.DfNail.main.IBasicVideo2dotNET.BitRate, Global.DfNail.main.IBasicVideo2dotNET.BitErrorRate, _
+            Global.DfNail.main.IBasicVideo2dotNET.VideoWidth, Global.DfNail.main.IBasicVideo2dotNET.VideoHeight, _
+            Global.DfNail.main.IBasicVideo2dotNET.get_SourceLeft, Global.DfNail.main.IBasicVideo2dotNET.get_SourceWidth, _
+            Global.DfNail.main.IBasicVideo2dotNET.get_SourceTop, Global.DfNail.main.IBasicVideo2dotNET.get_SourceHeight, _
+            Global.DfNail.main.IBasicVideo2dotNET.get_DestinationLeft, Global.DfNail.main.IBasicVideo2dotNET.get_DestinationWidth, _
+            Global.DfNail.main.IBasicVideo2dotNET.get_DestinationTop, Global.DfNail.main.IBasicVideo2dotNET.get_DestinationHeight
             Return &H80004001
         End Function
 
         Private Function NotCalled(ByVal Value As Integer) As Integer Implements _
-            Global.DfNail.main.IBasicVideo2dotNET.BitRate, Global.DfNail.main.IBasicVideo2dotNET.BitErrorRate, _
-            Global.DfNail.main.IBasicVideo2dotNET.VideoWidth, Global.DfNail.main.IBasicVideo2dotNET.VideoHeight, _
-            Global.DfNail.main.IBasicVideo2dotNET.put_SourceLeft, Global.DfNail.main.IBasicVideo2dotNET.get_SourceLeft, _
-            Global.DfNail.main.IBasicVideo2dotNET.put_SourceWidth, Global.DfNail.main.IBasicVideo2dotNET.get_SourceWidth, _
-            Global.DfNail.main.IBasicVideo2dotNET.put_SourceTop, Global.DfNail.main.IBasicVideo2dotNET.get_SourceTop, _
-            Global.DfNail.main.IBasicVideo2dotNET.put_SourceHeight, Global.DfNail.main.IBasicVideo2dotNET.get_SourceHeight, _
-            Global.DfNail.main.IBasicVideo2dotNET.put_DestinationLeft, Global.DfNail.main.IBasicVideo2dotNET.get_DestinationLeft, _
-            Global.DfNail.main.IBasicVideo2dotNET.put_DestinationWidth, Global.DfNail.main.IBasicVideo2dotNET.get_DestinationWidth, _
-            Global.DfNail.main.IBasicVideo2dotNET.put_DestinationTop, Global.DfNail.main.IBasicVideo2dotNET.get_DestinationTop, _
-            Global.DfNail.main.IBasicVideo2dotNET.put_DestinationHeight, Global.DfNail.main.IBasicVideo2dotNET.get_DestinationHeight
+            Global.DfNail.main.IBasicVideo2dotNET.put_SourceLeft, Global.DfNail.main.IBasicVideo2dotNET.put_SourceWidth, _
+            Global.DfNail.main.IBasicVideo2dotNET.put_SourceTop, Global.DfNail.main.IBasicVideo2dotNET.put_SourceHeight, _
+            Global.DfNail.main.IBasicVideo2dotNET.put_DestinationLeft, Global.DfNail.main.IBasicVideo2dotNET.put_DestinationWidth, _
+            Global.DfNail.main.IBasicVideo2dotNET.put_DestinationTop, Global.DfNail.main.IBasicVideo2dotNET.put_DestinationHeight
             Return &H80004001
         End Function
 
         Private Function NotCalled(ByVal A As Integer, ByVal B As Integer, ByVal C As Integer, ByVal D As Integer) As Integer Implements _
-            Global.DfNail.main.IBasicVideo2dotNET.SetSourcePosition, Global.DfNail.main.IBasicVideo2dotNET.GetSourcePosition, _
-            Global.DfNail.main.IBasicVideo2dotNET.SetDestinationPosition, Global.DfNail.main.IBasicVideo2dotNET.GetDestinationPosition
+            Global.DfNail.main.IBasicVideo2dotNET.SetSourcePosition, Global.DfNail.main.IBasicVideo2dotNET.SetDestinationPosition
+            Return &H80004001
+        End Function
+
+        Private Function NotCalledOut(ByRef A As Integer, ByRef B As Integer, ByRef C As Integer, ByRef D As Integer) As Integer Implements _
+            Global.DfNail.main.IBasicVideo2dotNET.GetSourcePosition, Global.DfNail.main.IBasicVideo2dotNET.GetDestinationPosition
             Return &H80004001
         End Function
 
@@ -214,12 +222,12 @@ Namespace Global.QuartzTypeLib
             Return &H80004001
         End Function
 
-        Private Function NotCalled(ByVal A As Integer, ByVal B As Integer) As Integer Implements _
+        Private Function NotCalledOut(ByRef A As Integer, ByRef B As Integer) As Integer Implements _
             Global.DfNail.main.IBasicVideo2dotNET.GetVideoSize, Global.DfNail.main.IBasicVideo2dotNET.GetPreferredAspectRatio
             Return &H80004001
         End Function
 
-        Private Function NotCalled(ByVal A As Integer, ByVal B As Integer, ByVal C As Integer, ByVal D As IntPtr) As Integer _
+        Private Function NotCalled(ByVal A As Integer, ByVal B As Integer, ByRef C As Integer, ByVal D As IntPtr) As Integer _
             Implements Global.DfNail.main.IBasicVideo2dotNET.GetVideoPaletteEntries
             Return &H80004001
         End Function

@@ -69,24 +69,49 @@ Public Class ListTests
                   Assert.Equal({"a.mp4", "b.mp4", "c.mp4", "d.mp4", "e.mp4"}, Column(Fms, 1))
                   Assert.True(Fms.ListView1.Enabled)
 
+                  Dim Chain() As String = {"b.mp4 基点です", "d.mp4 適合率", "a.mp4 適合率", "e.mp4 適合率", "c.mp4 適合しませんでした"}
                   SelectRows(Fms, 1)
                   Steps(Answer(DialogResult.OK))
                   Fms.全てのアイテムを並べ替えるToolStripMenuItem.PerformClick()
-                  Assert.Equal({"b.mp4 基点です", "d.mp4 適合率", "a.mp4 適合率", "e.mp4 適合率", "c.mp4 適合しませんでした"}, Statuses(Fms))
+                  Assert.Equal(Chain, Statuses(Fms))
                   Assert.True(Val(Fms.ListView1.Items(1).SubItems(8).Text.Substring(4)) > 50)
                   Assert.Equal(Color.Red, Fms.ListView1.Items(4).ForeColor)
+                  ' The table kept from that sort follows the rows it moved.
+                  SelectRows(Fms, 0)
+                  Steps(Answer(DialogResult.OK))
+                  Fms.全てのアイテムを並べ替えるToolStripMenuItem.PerformClick()
+                  Assert.Equal(Chain, Statuses(Fms))
 
                   SelectRows(Fms, 3)
                   Steps(Answer(DialogResult.OK))
                   Fms.選択したアイテム以降のみ並べ替えるToolStripMenuItem.PerformClick()
                   Assert.Equal({"b.mp4 移動しません", "d.mp4 移動しません", "a.mp4 移動しません", "e.mp4 基点です", "c.mp4 適合しませんでした"}, Statuses(Fms))
 
-                  Fms.ListView1.Items.Cast(Of ListViewItem).Last().Remove()
-                  Drop(Fms, C(2))
+                  ' A filter that drops a row in the middle of the kept table makes the next sort build a new one.
+                  SelectRows(Fms, 4)
+                  Fms.上絵ToolStripMenuItem.PerformClick()
+                  SelectRows(Fms, 2)
+                  Steps(Sub()
+                            Dim Fl As DfNail.J_Filter = Open(Of DfNail.J_Filter)()
+                            Fl.CheckBox4.Checked = True
+                            Fl.Button1.PerformClick()
+                        End Sub)
+                  Fms.選択したファイルを基準にフィルタするToolStripMenuItem.PerformClick()
+                  Assert.Equal({"b.mp4", "d.mp4", "a.mp4", "e.mp4"}, Column(Fms, 1))
+                  SelectRows(Fms, 0)
+                  Steps(Answer(DialogResult.OK))
+                  Fms.全てのアイテムを並べ替えるToolStripMenuItem.PerformClick()
+                  Assert.Equal(Chain.Take(4), Statuses(Fms))
+                  Fms.フィルタを初期値に戻すToolStripMenuItem.PerformClick()
+
+                  ' The fully automatic sort finds the start of the chain itself.
+                  Fms.全てToolStripMenuItem.PerformClick()
+                  Drop(Fms, C)
+                  SelectRows(Fms, 0)
                   Steps(Answer(DialogResult.OK))
                   Fms.全自動で並べ替える.PerformClick()
-                  Assert.Equal({"b.mp4 基点です", "d.mp4 適合率", "a.mp4 適合率", "e.mp4 適合率", "c.mp4 適合しませんでした"}, Statuses(Fms))
-                  Assert.Equal({"情報", "情報", "情報"}, Answered)
+                  Assert.Equal(Chain, Statuses(Fms))
+                  Assert.Equal({"情報", "情報", "情報", "情報", "情報"}, Answered)
               End Sub)
     End Sub
 
@@ -167,7 +192,8 @@ Public Class ListTests
                   Steps(Choose(Fms.SaveFileDialog1, Path.Combine(Out, "single.jpg")))
                   Fms.最後のイメージを使用ToolStripMenuItem1.PerformClick()
                   Assert.Equal(File.ReadAllBytes(Pic(C(1), "_E.bmp")), File.ReadAllBytes(Path.Combine(Out, "single.jpg")))
-                  Assert.True(File.Exists(Path.Combine(Out, "MtData", "single.jpg")))
+                  Assert.True(File.Exists(Path.Combine(Out, "MtData", "single.mp4")))
+                  Assert.Equal(Path.Combine(Out, "MtData", "single.mp4"), Column(Fms, 2)(1))
                   Assert.False(File.Exists(C(1)))
               End Sub)
     End Sub

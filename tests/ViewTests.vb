@@ -30,13 +30,18 @@ Public Class ViewTests
                             Sfm.選択アイテムToolStripMenuItem.PerformClick()
                             Assert.Equal(4, Fms.ListView1.Items.Count)
                             Assert.Equal(4, Sfm.ListView1.Items.Count)
+                            Sfm.ListView1.Items(0).Selected = True
                             Sfm.ListView1.Items(2).Selected = True
+                            Sfm.選択アイテム以外をクリアToolStripMenuItem.PerformClick()
+                            Assert.Equal({"c1.mp4", "c3.mp4"}, Column(Fms, 1))
+                            Sfm.ListView1.SelectedItems.Clear()
+                            Sfm.ListView1.Items(1).Selected = True
                             Sfm.Close()
                         End Sub)
                   Fms.Snw.PerformClick()
                   Assert.True(Fms.Visible)
                   Assert.False(Fms.Snw.Checked)
-                  Assert.Equal({2}, Selected(Fms))
+                  Assert.Equal({1}, Selected(Fms))
               End Sub)
     End Sub
 
@@ -108,6 +113,15 @@ Public Class ViewTests
                   Frm.ToolStripMenuItem2.PerformClick()
                   Assert.Equal({-1, -1, 0, 1, 2}, Frm.Ix)
                   Assert.Equal("c1.mp4", Frm.Lb(2).Text)
+                  ' A filter that drops the shown rows leaves the boxes empty.
+                  Steps(Sub()
+                            Dim Fl As DfNail.J_Filter = Open(Of DfNail.J_Filter)()
+                            Fl.T1.Text = ".avi"
+                            Fl.Button1.PerformClick()
+                        End Sub)
+                  Frm.ToolStripMenuItem2.PerformClick()
+                  Assert.Empty(Column(Fms, 1))
+                  Assert.All(Frm.Pb, Sub(P) Assert.Null(P.Image))
                   Frm.Close()
               End Sub)
     End Sub
@@ -186,8 +200,39 @@ Public Class ViewTests
                   End While
                   Assert.Equal("File - 2 : c2.mp4", Fmd.Text)
                   Assert.Equal({1}, Selected(Fms))
+                  Dim Graph As QuartzTypeLib.FilgraphManager = Fmd.mGrp
                   Fmd.Close()
                   Assert.Same(Fms.ContextMenuStrip1, Fms.ListView1.ContextMenuStrip)
+                  ' Closing stops the file that was playing.
+                  Dim Stopped As Double = Graph.CurrentPosition
+                  Threading.Thread.Sleep(300)
+                  Assert.Equal(Stopped, Graph.CurrentPosition)
+              End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub PlayAfterAPauseInTheWaitOfAFileWithNoLengthGoesOnToTheNextFile()
+        Dim Raw As String = Path.Combine(Dir, "a.m2v")
+        Process.Start(New ProcessStartInfo("ffmpeg", "-v error -y -f lavfi -i color=red:s=64x48:r=25:d=1 -f mpeg2video """ & Raw & """") With {.UseShellExecute = False}).WaitForExit()
+        Start(Sub(Fms)
+                  Drop(Fms, Raw, Clips(0))
+                  Fms.ListView1.Items(0).Selected = True
+                  Fms.RunW.PerformClick()
+                  Dim Fmd As DfNail.RunMov = Open(Of DfNail.RunMov)()
+                  ' Pause while the window waits on a file with no length, then play again.
+                  Later(Sub() Fmd.Button4.PerformClick(), 500)
+                  Dim Wait As Stopwatch = Stopwatch.StartNew()
+                  While Wait.ElapsedMilliseconds < 1500
+                      Application.DoEvents()
+                  End While
+                  Assert.Equal("** / ** Sec", Fmd.Label1.Text)
+                  Fmd.Button2.PerformClick()
+                  Wait.Restart()
+                  While Fmd.Text.StartsWith("File - 1") AndAlso Wait.ElapsedMilliseconds < 6000
+                      Application.DoEvents()
+                  End While
+                  Assert.Equal("File - 2 : c1.mp4", Fmd.Text)
+                  Fmd.Close()
               End Sub)
     End Sub
 End Class
