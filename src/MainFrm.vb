@@ -463,10 +463,11 @@ Public Class MainFrm
 
     Private Sub Snap()
         Try
-            ' The snapshot takes the centre row's three images and its index and title.
-            Sf.PictureBox1.Image = PictureBox7.Image
-            Sf.PictureBox2.Image = PictureBox8.Image
-            Sf.PictureBox3.Image = PictureBox9.Image
+            ' The snapshot takes copies of the centre row's three images, as FormReset disposes the
+            ' preview's own at its next move, and its index and title.
+            Sf.PictureBox1.Image = If(PictureBox7.Image Is Nothing, Nothing, New Bitmap(PictureBox7.Image))
+            Sf.PictureBox2.Image = If(PictureBox8.Image Is Nothing, Nothing, New Bitmap(PictureBox8.Image))
+            Sf.PictureBox3.Image = If(PictureBox9.Image Is Nothing, Nothing, New Bitmap(PictureBox9.Image))
             Sf.Text = L3.Text + " - " + Label3.Text
             Sf.Ook()
             Sf.Show()

@@ -151,7 +151,11 @@ Public Class ViewTests
                   Frm.スナップショットToolStripMenuItem.PerformClick()
                   Dim Sf As DfNail.Snap = Open(Of DfNail.Snap)()
                   Assert.Equal("5 - c5.mp4", Sf.Text)
-                  Assert.Same(Frm.PictureBox9.Image, Sf.PictureBox3.Image)
+                  Assert.Equal(CType(Frm.PictureBox9.Image, Bitmap).GetPixel(16, 12), CType(Sf.PictureBox3.Image, Bitmap).GetPixel(16, 12))
+                  ' The snapshot keeps its images when the preview moves on.
+                  Raise(Frm.PictureBox1, "OnClick", EventArgs.Empty)
+                  Assert.Equal({2}, Selected(Fms))
+                  Assert.Equal(32, Sf.PictureBox3.Image.Width)
                   Frm.Close()
                   Assert.False(Fms.TstToolStripMenuItem.Checked)
               End Sub)
