@@ -687,8 +687,6 @@ Mtst:
 #Region "ファイルを削除"
     Private Sub ファイルを削除ToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles ファイルを削除ToolStripMenuItem.Click
         Try
-            ' Deleting files changes row positions, so Ps is marked stale.
-            PsFg = False
             'イベント用フラグ(無用なイベントを無視する）
             EvCan = True
             ItmErase()
@@ -1351,11 +1349,9 @@ NextPc:
         RdDr()
     End Sub
     Private Sub 選択アイテムをクリアToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles 選択アイテムをクリアToolStripMenuItem.Click
-        PsFg = False
         ItmClear()
     End Sub
     Private Sub 選択アイテム以外をクリアToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles 選択アイテム以外をクリアToolStripMenuItem.Click
-        PsFg = False
         Dim LsCpr() As Boolean
         Dim ForCount As Integer
         Dim Slet As Integer

@@ -34,8 +34,8 @@ Public Class 再生実験
 
     Private Sub 再生実験_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         On Error Resume Next
-        ' The graph is stopped and its video window let go before the owner window goes.
-        Mc.Stop() : vw.Owner = 0 : vw = Nothing
+        ' ResetRes stops the graph and lets its video window go before the owner window goes.
+        ResetRes() : vw = Nothing
         bv = Nothing
         Ev = Nothing
         Mc = Nothing

@@ -89,6 +89,14 @@ Module Ui
                End Sub
     End Function
 
+    ''' <summary>Runs the program's messages for Ms, or until Done holds.</summary>
+    Public Sub Pump(ByVal Ms As Integer, Optional ByVal Done As Func(Of Boolean) = Nothing)
+        Dim Wait As Stopwatch = Stopwatch.StartNew()
+        While Wait.ElapsedMilliseconds < Ms AndAlso (Done Is Nothing OrElse Not Done())
+            Application.DoEvents()
+        End While
+    End Sub
+
     ''' <summary>A new empty folder for one test's files.</summary>
     Public Function NewDir() As String
         Dim D As String = Path.Combine(Path.GetTempPath(), "dfnail-" & Guid.NewGuid().ToString("N"))

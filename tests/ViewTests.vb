@@ -189,19 +189,13 @@ Public Class ViewTests
                   Assert.Null(Fms.ListView1.ContextMenuStrip)
                   Fmd.Button4.PerformClick()
                   Fmd.TrackBar1.Value = 50
-                  Dim Wait As Stopwatch = Stopwatch.StartNew()
-                  While Wait.ElapsedMilliseconds < 600
-                      Application.DoEvents()
-                  End While
+                  Pump(600)
                   Assert.Equal("1.5 / 3.0 Sec", Fmd.Label1.Text)
 
                   Fms.ListView1.Items(0).Selected = True
                   Assert.Equal("File - 1 : c1.mp4", Fmd.Text)
                   Fmd.TrackBar1.Value = 99
-                  Wait.Restart()
-                  While Fmd.Text = "File - 1 : c1.mp4" AndAlso Wait.ElapsedMilliseconds < 3000
-                      Application.DoEvents()
-                  End While
+                  Pump(3000, Function() Fmd.Text <> "File - 1 : c1.mp4")
                   Assert.Equal("File - 2 : c2.mp4", Fmd.Text)
                   Assert.Equal({1}, Selected(Fms))
                   Dim Graph As QuartzTypeLib.FilgraphManager = Fmd.mGrp
@@ -225,16 +219,10 @@ Public Class ViewTests
                   Dim Fmd As DfNail.RunMov = Open(Of DfNail.RunMov)()
                   ' Pause while the window waits on a file with no length, then play again.
                   Later(Sub() Fmd.Button4.PerformClick(), 500)
-                  Dim Wait As Stopwatch = Stopwatch.StartNew()
-                  While Wait.ElapsedMilliseconds < 1500
-                      Application.DoEvents()
-                  End While
+                  Pump(1500)
                   Assert.Equal("** / ** Sec", Fmd.Label1.Text)
                   Fmd.Button2.PerformClick()
-                  Wait.Restart()
-                  While Fmd.Text.StartsWith("File - 1") AndAlso Wait.ElapsedMilliseconds < 6000
-                      Application.DoEvents()
-                  End While
+                  Pump(6000, Function() Not Fmd.Text.StartsWith("File - 1"))
                   Assert.Equal("File - 2 : c1.mp4", Fmd.Text)
                   Fmd.Close()
               End Sub)
