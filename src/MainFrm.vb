@@ -435,7 +435,7 @@ Public Class MainFrm
         End Try
     End Sub
 
-    Private Sub ListView1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) _
+    Private Sub MainFrm_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) _
         Handles Me.KeyDown, P5.KeyDown, Label1.KeyDown, Label2.KeyDown, Label3.KeyDown, Label4.KeyDown, Label5.KeyDown, _
                 P4.KeyDown, P3.KeyDown, P2.KeyDown, P1.KeyDown, PictureBox1.KeyDown, _
                 PictureBox2.KeyDown, PictureBox3.KeyDown, PictureBox4.KeyDown, PictureBox5.KeyDown, _

@@ -336,7 +336,7 @@ Mtst:
 
         End Try
     End Sub
-    Private Sub Button4_Click_1(sender As System.Object, e As System.EventArgs) Handles Button4.Click
+    Private Sub Button4_Click(sender As System.Object, e As System.EventArgs) Handles Button4.Click
         ' This only sets the flag. The running loop notices it at its next poll, and GetAllImages'
         ' Finally restores the button text.
         Tfg = True
@@ -396,7 +396,7 @@ Mtst:
 #End Region
 #Region "ドラッグ＆ドロップイベント"
     ''' <summary>ドラッグアンドドロップ</summary>
-    Private Sub Form1_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles MyBase.DragDrop
+    Private Sub ShowView_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles MyBase.DragDrop
         Dim Ar() As String                                      '追加データ
         Dim Ms() As String                                      '抽出データ
         Dim C_Ext As String '拡張子の格納
@@ -443,7 +443,7 @@ Mtst:
         Array.Sort(Ar)
         GetAllImages(Ar)
     End Sub
-    Private Sub Form1_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles MyBase.DragEnter
+    Private Sub ShowView_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles MyBase.DragEnter
         ' Only file drops get the Copy effect. Anything else keeps DragDropEffects.None and is
         ' refused.
         If e.Data.GetDataPresent(DataFormats.FileDrop) Then
@@ -2784,7 +2784,7 @@ Pst:        With .Items(i)
     ''' Opens the playback window over the whole list. The context menu is removed while it runs,
     ''' and SelectedIndexChanged treats the missing menu as the sign that playback is active.
     ''' </summary>
-    Private Sub ToolStripMenuItem4_Click(sender As System.Object, e As System.EventArgs) Handles RunW.Click
+    Private Sub RunW_Click(sender As System.Object, e As System.EventArgs) Handles RunW.Click
         Dim LpCount As Integer
 
         With ListView1

@@ -76,15 +76,15 @@ Public Class 再生
             Mp = DirectCast(mGrp, IMediaPosition)
             vw = DirectCast(mGrp, IVideoWindow)
             Dim wd, hg As Integer
-            Dim xx As Single
+            Dim Aspect As Single
             wd = bv.SourceWidth
             hg = bv.SourceHeight
-            xx = wd / hg
+            Aspect = wd / hg
 
             ' Sz = 0 keeps the source size. Otherwise the width becomes Sz and the height keeps
             ' the aspect ratio, e.g. 640x480 with Sz 160 → 160x120.
             VdW = IIf(Sz = 0, wd, Sz)
-            VdH = IIf(Sz = 0, hg, (Sz / xx))
+            VdH = IIf(Sz = 0, hg, (Sz / Aspect))
             Dim Cw, Ch As Integer
             Cw = PictureBoxX.Width
             Ch = PictureBoxX.Height
@@ -164,7 +164,7 @@ Public Class 再生
         ' A failed grab leaves the slot and its box with the frame they had.
         Dim pBuffer As IntPtr
         Try
-            Dim fow As QuartzTypeLib.IBasicVideo2 = mGrp
+            Dim Bv2 As QuartzTypeLib.IBasicVideo2 = mGrp
             Dim CaptureGraph As main.IBasicVideo2dotNET = mGrp
             Dim pBufferSize As Integer
             ' The first call, with IntPtr.Zero, only reports the buffer size needed.
@@ -179,9 +179,9 @@ Public Class 再生
             ' example, width 320 at 32 bits gives stride -1280 and a start of pBuffer +
             ' pBufferSize - 1280.
             Dim Bits As Integer = Runtime.InteropServices.Marshal.ReadInt16(pBuffer, 14)
-            Dim Stride As Integer = ((fow.SourceWidth * Bits + 31) \ 32) * 4
-            bmp = New Bitmap(fow.SourceWidth, _
-                fow.SourceHeight, _
+            Dim Stride As Integer = ((Bv2.SourceWidth * Bits + 31) \ 32) * 4
+            bmp = New Bitmap(Bv2.SourceWidth, _
+                Bv2.SourceHeight, _
                 -Stride, _
                 If(Bits = 24, Imaging.PixelFormat.Format24bppRgb, Imaging.PixelFormat.Format32bppRgb), _
                 New IntPtr(pBuffer.ToInt64() + (pBufferSize - Stride)))
@@ -246,17 +246,17 @@ Public Class 再生
     ''' <summary>
     ''' Clicking a thumbnail makes it the next capture slot.
     ''' </summary>
-    Private Sub PictureBox2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles P0.Click
+    Private Sub P0_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles P0.Click
         P0.BackColor = Color.Red : P1.BackColor = Color.FromName("Control") : P2.BackColor = Color.FromName("Control")
         SlBmp = 0
     End Sub
 
-    Private Sub PictureBox3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles P1.Click
+    Private Sub P1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles P1.Click
         P0.BackColor = Color.FromName("Control") : P1.BackColor = Color.Red : P2.BackColor = Color.FromName("Control")
         SlBmp = 1
     End Sub
 
-    Private Sub PictureBox4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles P2.Click
+    Private Sub P2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles P2.Click
         P0.BackColor = Color.FromName("Control") : P1.BackColor = Color.FromName("Control") : P2.BackColor = Color.Red
         SlBmp = 2
     End Sub
