@@ -41,17 +41,17 @@ Public Class RunMov
             Exit While
         End While
         Try
-            bv = CType(mGrp, QuartzTypeLib.IBasicVideo)
-            Ev = CType(mGrp, QuartzTypeLib.IMediaEvent)
-            Mc = CType(mGrp, QuartzTypeLib.IMediaControl)
-            Mp = CType(mGrp, QuartzTypeLib.IMediaPosition)
-            Av = CType(mGrp, QuartzTypeLib.IBasicAudio)
-            vw = CType(mGrp, QuartzTypeLib.IVideoWindow)
+            bv = mGrp
+            Ev = mGrp
+            Mc = mGrp
+            Mp = mGrp
+            Av = mGrp
+            vw = mGrp
 
             With vw
                 .WindowStyle = &H40000000
                 ' The video is drawn inside PictureBox1.
-                .Owner = CInt(PictureBox1.Handle)
+                .Owner = PictureBox1.Handle
             End With
 
             Tme = Mp.Duration
@@ -64,7 +64,7 @@ Public Class RunMov
             End If
 
             TrackBar1.Value = 0
-            Me.Text = "File - " & CStr((main.NowIndex + 1)) & " : " & Path.GetFileName(main.MovList(main.NowIndex))
+            Me.Text = "File - " & (main.NowIndex + 1) & " : " & Path.GetFileName(main.MovList(main.NowIndex))
 
             'ビデオの再生
             mGrp.Run()
@@ -108,7 +108,7 @@ Public Class RunMov
         Hi = bv.VideoHeight
         ' For a 640x480 source, St is about 1.333. A 264 px width then gives 198 px, and if that
         ' is too tall, the width is derived from the height.
-        St = CType(Wi / Hi, Single)
+        St = Wi / Hi
 
         PictureBox1.Width = Me.Width - 8
         PictureBox1.Height = Me.Height - 160

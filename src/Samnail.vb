@@ -203,7 +203,7 @@ Public Class Samnail
         Try
             EvCan = True
             Dim mdt As Single = e.Delta
-            Dim sp As Integer = CInt(CSng(Math.Abs(mdt) / 4))
+            Dim sp As Integer = CInt(Math.Abs(mdt) / 4)
 
             If (Control.ModifierKeys And Keys.Control) = Keys.Control Then
                 If mdt < 0 Then

@@ -52,7 +52,7 @@ Public Class Snap
         ' Ten-pixel gaps sit before, between and after the images, and height equals width, so
         ' each image is square. For example, a form 300 wide gives P1 290 and, with three images,
         ' (290 - 40) / 3 = 83.
-        Dim bw As Integer = CInt((Me.P1.Width - (cnt + 1) * 10) / CDbl(cnt))
+        Dim bw As Integer = CInt((Me.P1.Width - (cnt + 1) * 10) / cnt)
         Me.PictureBox1.Width = bw
         Me.PictureBox2.Width = bw
         Me.PictureBox3.Width = bw

@@ -70,11 +70,11 @@ Public Class 再生
         Dim FL As New System.IO.FileInfo(PlayName)
         Try
 
-            bv = DirectCast(mGrp, IBasicVideo)
-            Ev = DirectCast(mGrp, IMediaEvent)
-            Mc = DirectCast(mGrp, IMediaControl)
-            Mp = DirectCast(mGrp, IMediaPosition)
-            vw = DirectCast(mGrp, IVideoWindow)
+            bv = mGrp
+            Ev = mGrp
+            Mc = mGrp
+            Mp = mGrp
+            vw = mGrp
             Dim wd, hg As Integer
             Dim Aspect As Single
             wd = bv.SourceWidth
@@ -184,7 +184,7 @@ Public Class 再生
                 Bv2.SourceHeight, _
                 -Stride, _
                 If(Bits = 24, Imaging.PixelFormat.Format24bppRgb, Imaging.PixelFormat.Format32bppRgb), _
-                New IntPtr(pBuffer.ToInt64() + (pBufferSize - Stride)))
+                pBuffer + (pBufferSize - Stride))
             ' bmp still reads from pBuffer, so its pixels must be copied here before FreeHGlobal.
             ' Freeing first would leave bmp pointing at released memory.
             Dim Old As Bitmap = AxBmp(SlBmp)

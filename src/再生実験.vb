@@ -163,7 +163,7 @@ Public Class 再生実験
             Dim Bits As Integer = Marshal.ReadInt16(Hd, 14)
             Dim Stride As Integer = ((Bv2.SourceWidth * Bits + 31) \ 32) * 4
             BmpTmp = New Bitmap(Bv2.SourceWidth, Bv2.SourceHeight, -Stride, _
-                                If(Bits = 24, PixelFormat.Format24bppRgb, PixelFormat.Format32bppRgb), CType(CLng(Hd) + (BufSize - Stride), IntPtr))
+                                If(Bits = 24, PixelFormat.Format24bppRgb, PixelFormat.Format32bppRgb), Hd + (BufSize - Stride))
             ' BmpTmp reads the unmanaged buffer directly, so this scaled copy has to be made
             ' before the buffer is freed.
             AxBmp = New Bitmap(BmpTmp, New Size(VdW, VdH))
