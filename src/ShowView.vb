@@ -55,8 +55,6 @@ Public Class ShowView
             ' Ps is indexed by row position, and new rows make it stale.
             PsFg = False
 
-            '計測用タイマー
-            Dim sw As New Stopwatch
             '保管配列
             Dim RdStr(9) As String
 
@@ -364,7 +362,6 @@ Mtst:
     ''' <remarks></remarks>
     Private Sub FormReset()
         Try
-            Dim Pc As New Bitmap(150, 150)
             main.EvCan = True
             With ListView1
                 ' Clear removes the columns as well as the rows, and detaches every ListViewItem,
@@ -839,8 +836,6 @@ Mtst:
         ReList()
     End Sub
     Public Sub HighUp()
-        '並べ替える先頭の行番号
-        Dim SplitFigure As Integer
         Dim DataStr() As ListViewItem
         '選択アイテム数
         Dim SlItms As Integer
@@ -1159,10 +1154,9 @@ NextPc:
     End Sub
 
     Private Sub イメージの手動取り込みToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles イメージの手動取り込みToolStripMenuItem.Click
-        Dim F As ListView = ListView1
         Dim Plg As 再生
         Dim FileN As String
-        With F
+        With ListView1
             If .SelectedItems.Count = 0 Then Exit Sub
             Plg = New 再生
             FileN = .SelectedItems(0).SubItems(2).Text
@@ -1695,8 +1689,6 @@ Pst:        With .Items(i)
         ' selection. EvCan is held throughout because re-selecting rows raises
         ' SelectedIndexChanged, whose handler calls ReList again.
         Try
-            Dim sw As New Stopwatch
-            Dim RnStr(5) As String
             Dim TPath(2) As String
 
             Dim Slc() As Integer
@@ -1709,8 +1701,6 @@ Pst:        With .Items(i)
             'イベント用フラグに接続
 
             EvCan = True
-            'ストップ
-            sw.Start()
             'ウインドウが存在しなければ中止
             If TstToolStripMenuItem.Checked = False Then Exit Sub
             With ListView1
@@ -1730,9 +1720,6 @@ Pst:        With .Items(i)
                 If .SelectedItems.Count = 0 Then Exit Sub
                 SlIx = .SelectedItems(0).Index
 
-                RnStr(0) = sw.ElapsedMilliseconds.ToString
-                sw.Reset()
-                sw.Start()
                 '選択アイテムの前後を表示するループ
                 For SrchCount As Integer = SlIx - 2 To SlIx + 2
                     ' VwC is the slot and InC its first picture box, so slot n uses Pb(3n) to
@@ -1769,16 +1756,10 @@ Pst:        With .Items(i)
                     VwC += 1
                 Next
 
-                RnStr(1) = sw.ElapsedMilliseconds.ToString
-                sw.Reset()
-                sw.Start()
                 'バックアップから再描画
                 For ActC As Integer = 0 To Slc.Length - 1
                     .Items(Slc(ActC)).Selected = True
                 Next
-                RnStr(2) = sw.ElapsedMilliseconds.ToString
-                sw.Reset()
-                sw.Start()
             End With
 
         Catch ex As Exception
@@ -1943,10 +1924,6 @@ Pst:        With .Items(i)
         Static Mse_Y As Integer
         'ドラッグを行わないフラグ
         Static Ssfg As Boolean
-        'ダグ＆ドロップの状態
-        Dim Drdf As DragDropEffects
-        'Ctrlキーチェック
-        Dim Dfbg As Boolean
         Try
             With ListView1
                 'マウスが左クリックにあるとき
@@ -2010,11 +1987,9 @@ Pst:        With .Items(i)
                 If (ModifierKeys And Keys.Control) = Keys.Control Then
                     ' Ctrl gives a copy, otherwise a move. DoDragDrop returns once the drop has
                     ' completed.
-                    Drdf = ListView1.DoDragDrop(Dobj, DragDropEffects.Copy)
-                    Dfbg = True
+                    ListView1.DoDragDrop(Dobj, DragDropEffects.Copy)
                 Else
-                    Drdf = ListView1.DoDragDrop(Dobj, DragDropEffects.Move)
-                    Dfbg = False
+                    ListView1.DoDragDrop(Dobj, DragDropEffects.Move)
                 End If
 
                 'ダグ＆ドロップの実現のためループ
@@ -2043,11 +2018,6 @@ Pst:        With .Items(i)
         'ファイル名を代入
         Dim i As Integer
         Dim FileS As String
-        Dim FlT(3) As String
-        FlT(0) = ""
-        FlT(1) = ""
-        FlT(2) = ""
-        FlT(3) = ""
 
         With ListView1
             For ForCount As Integer = 0 To .SelectedItems.Count - 1
@@ -2707,7 +2677,6 @@ Pst:        With .Items(i)
         Dim C_Path() As String
         Dim EmNme() As String
         Dim ListF As New ArrayList
-        Dim Sltg As String
         With OpenFileDialog1
             .Multiselect = True
             .Title = "アイテムの追加"
@@ -2715,7 +2684,6 @@ Pst:        With .Items(i)
                 Exit Sub
             End If
             C_Path = .FileNames
-            Sltg = .FileName
         End With
         '速度計測ストップ開始
         Tme.Reset()

@@ -139,10 +139,8 @@ System.IO.Path.Combine(System.Windows.Forms.Application.StartupPath, "D3Pic")
     Public Function CheckSys(ByVal FileN As String) As Boolean
         Try
             Dim info As New System.IO.FileInfo(FileN)
-            Dim m_attrs As FileAttributes = CType(info.Attributes, FileAttributes)
             ' True means the file is not a system file. A missing or unreadable path gives False.
-            Dim erra As Integer = m_attrs And FileAttributes.System
-            If erra = 0 Then
+            If (info.Attributes And FileAttributes.System) = 0 Then
                 CheckSys = True
             Else
                 CheckSys = False

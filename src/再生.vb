@@ -277,7 +277,6 @@ Public Class 再生
     End Sub
 
     Private Sub SaveImageFile()
-        Dim SvNam(2) As String
         Dim flNam As String
         Dim Rwsz As Integer
         Dim Flds As Long
