@@ -1587,7 +1587,7 @@ Pst:        With .Items(i)
         'テンポラリフォルダで生成されるフォルダをリストから無視する
 
         DirN = DirN2.Split(Path.DirectorySeparatorChar)
-        If DirN(DirN.Length - 1) = "D3Pic" Then Return True
+        If DirN(DirN.Length - 1) = D_Fol Then Return True
         'フォルダの存在するファイルはシステムファイルとして捕捉
         If CheckSys(C_Files) = False Then Return True
 

@@ -12,7 +12,7 @@ Module main
 
 
     Public DmFol As String = _
-System.IO.Path.Combine(System.Windows.Forms.Application.StartupPath, "D3Pic")
+System.IO.Path.Combine(System.Windows.Forms.Application.StartupPath, D_Fol)
     '画面の固定要素
     Private FlsN As String = _
     System.IO.Path.Combine(System.Windows.Forms.Application.StartupPath, "Set.dat")
@@ -502,7 +502,7 @@ loopA:
         ' extension: C:\v\a.mp4 gives C:\v\D3Pic\a.mp4.dat and a.mp4_F.jpg. Slot 0 is always the
         ' .dat, and callers loop over slots 0 to 3.
         Dim Base As String = System.IO.Path.GetDirectoryName(BaseFileName)
-        Base = Base & System.IO.Path.DirectorySeparatorChar & "D3Pic"
+        Base = Base & System.IO.Path.DirectorySeparatorChar & D_Fol
         Dim Namae As String = System.IO.Path.GetFileName(BaseFileName)
         Base = System.IO.Path.Combine(Base, Namae)
         DatFile = Base & ".dat"
