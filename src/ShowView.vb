@@ -1083,12 +1083,12 @@ Mtst:
                                 GoTo NextPc
                             End If
                         Next
-                        Dim LItme = ListView1.Items(i)
-                        Dim NmStr As String = LItme.SubItems(2).Text
+                        Dim LItem = ListView1.Items(i)
+                        Dim NmStr As String = LItem.SubItems(2).Text
                         Dim RtStr As String = ""
                         GetSubFileName(NmStr, RtStr, Fld(0), Fld(1), Fld(2))
-                        .Id(StPc).Text = LItme.Index + 1
-                        .Lb(StPc).Text = Path.GetFileName((LItme.SubItems(2).Text))
+                        .Id(StPc).Text = LItem.Index + 1
+                        .Lb(StPc).Text = Path.GetFileName((LItem.SubItems(2).Text))
                         .Ix(StPc) = i
                         For FCount As Integer = 0 To 2
                             If File.Exists(Fld(FCount)) Then
