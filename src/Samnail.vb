@@ -3,12 +3,13 @@ Public Class Samnail
     Public NowPos As Integer
     ''' <summary>
     ''' Copies the row numbers kept in column 4 of the selected thumbnails to the main list through
-    ''' TopFocus. Does nothing when nothing is selected, and Val turns text that is not a number
-    ''' into 0.
+    ''' TopFocus. When nothing is selected, the main list's selection is cleared, and Val turns
+    ''' text that is not a number into 0.
     ''' </summary>
     Private Sub LvSelect()
         With ListView1
             If .SelectedItems.Count = 0 Then
+                Fms.ListView1.SelectedItems.Clear()
                 Return
             End If
             Dim al(.SelectedItems.Count - 1) As Integer

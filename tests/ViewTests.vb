@@ -19,6 +19,10 @@ Public Class ViewTests
                             Assert.Equal(5, Sfm.ListView1.Items.Count)
                             Assert.Equal(5, Sfm.ImageList1.Images.Count)
                             Assert.Equal(Color.Red.R, CType(Sfm.ImageList1.Images(0), Bitmap).GetPixel(16, 16).R)
+                            ' With nothing picked here, the row selected in the main list before is not cleared.
+                            Sfm.ListView1.SelectedItems.Clear()
+                            Sfm.選択アイテムToolStripMenuItem.PerformClick()
+                            Assert.Equal(5, Fms.ListView1.Items.Count)
                             Sfm.小さくするToolStripMenuItem.PerformClick()
                             Assert.Equal(226, Sfm.H_Size)
                             Assert.Equal(New Size(226, 226), Sfm.ImageList1.ImageSize)
