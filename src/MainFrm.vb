@@ -39,6 +39,8 @@ Public Class MainFrm
     Private Sub MainFrm_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         'イメージプレビューのチェックを外す
         main.Fms.TstToolStripMenuItem.Checked = False
+        ' Disposing Sf raises no Snap_FormClosed, so the next snapshot is told here to make a new one.
+        main.SnFg = False
 
         ' Sf stays Nothing until a snapshot is first opened, and the exception from that case is
         ' ignored here.

@@ -162,6 +162,12 @@ Public Class ViewTests
                   Assert.Equal(32, Sf.PictureBox3.Image.Width)
                   Frm.Close()
                   Assert.False(Fms.TstToolStripMenuItem.Checked)
+                  ' The preview opened again makes its own snapshot, as closing disposed the first.
+                  Fms.TstToolStripMenuItem.PerformClick()
+                  Frm = Open(Of DfNail.MainFrm)()
+                  Frm.スナップショットToolStripMenuItem.PerformClick()
+                  Assert.Equal("3 - c3.mp4", Open(Of DfNail.Snap)().Text)
+                  Frm.Close()
               End Sub)
     End Sub
 
