@@ -197,8 +197,8 @@ Public Class Samnail
     End Sub
     ''' <summary>
     ''' Ctrl plus the wheel resizes by the absolute Delta divided by 4, so one notch of 120 gives a
-    ''' step of 30, the same as the menu. A size outside 30 to 256 is clamped, and SmList rebuilds
-    ''' the thumbnails at the new size either way.
+    ''' step of 30, the same as the menu. A size outside 30 to 256 is clamped, and then SmList
+    ''' rebuilds the thumbnails at the new size, as the menu's items do.
     ''' </summary>
     Private Sub ListView1_MouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ListView1.MouseWheel
         Try
@@ -216,15 +216,12 @@ Public Class Samnail
                 End If
                 If H_Size > 256 Then
                     H_Size = 256
-                    Fms.SmList(NowPos)
                 Else
                     If H_Size < 30 Then
                         H_Size = 30
-                        Fms.SmList(NowPos)
-                    Else
-                        Fms.SmList(NowPos)
                     End If
                 End If
+                Fms.SmList(NowPos)
             End If
         Catch ex As Exception
 
